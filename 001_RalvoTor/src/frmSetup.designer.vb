@@ -1,0 +1,57 @@
+Partial Class frmSetup
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tvNavAvailableImages As System.Windows.Forms.TreeView
+    Friend WithEvents btnNavApply As System.Windows.Forms.Button
+    Friend WithEvents btnNavRemoveNode As System.Windows.Forms.Button
+    Friend WithEvents btnNavAddChild As System.Windows.Forms.Button
+    Friend WithEvents btnNavAddNode As System.Windows.Forms.Button
+    Public WithEvents TabSchemes As System.Windows.Forms.TabPage
+    Friend WithEvents tsSchemes As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSaveScheme As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbNewScheme As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbCopyScheme As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDeleteScheme As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupItem As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Private WithEvents Gutter As RalvoTor.MG_NumberGutter
+    Friend WithEvents lblColorSample As System.Windows.Forms.Label
+    Friend WithEvents picColor2 As System.Windows.Forms.PictureBox
+    Friend WithEvents btnRemoveCustom As System.Windows.Forms.Button
+    Friend WithEvents btnApplyToAll As System.Windows.Forms.Button
+    Friend WithEvents pbColorPicker2 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblDescription As System.Windows.Forms.Label
+    Friend WithEvents txtDescription As System.Windows.Forms.TextBox
+    Friend WithEvents btnAddCustom As System.Windows.Forms.Button
+    Friend WithEvents lblFontSize As System.Windows.Forms.Label
+    Friend WithEvents cboSize As System.Windows.Forms.ComboBox
+    Friend WithEvents chkUnderline As System.Windows.Forms.CheckBox
+    Friend WithEvents chkItalic As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBold As System.Windows.Forms.CheckBox
+    Friend WithEvents lblText As System.Windows.Forms.Label
+    Friend WithEvents lblFont As System.Windows.Forms.Label
+    Friend WithEvents cboFont As System.Windows.Forms.ComboBox
+    Friend WithEvents lblColor As System.Windows.Forms.Label
+    Friend WithEvents tvCodes As RalvoTor.MG_TreeView_MSDD
+    Friend WithEvents cboColor As ColorComboControl.ColorCombo
+    Friend WithEvents txtGcode As System.Windows.Forms.TextBox
+    Friend WithEvents GroupScheme As System.Windows.Forms.GroupBox
+    Public WithEvents lblIndent As System.Windows.Forms.Label
+    Public WithEvents lblSchemeName As System.Windows.Forms.Label
+    Public WithEvents cboIndent As System.Windows.Forms.ComboBox
+    Public WithEvents cboScheme As System.Windows.Forms.ComboBox
+    Public WithEvents TabGeneral As System.Windows.Forms.TabPage
+    Friend WithEvents tsGeneral As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSaveGeneral As System.Windows.Forms.ToolStripButton
+    Friend WithEvents gbFileSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents chkMaximizeChildWindows As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowLineNumbers As System.Windows.Forms.CheckBox
+    Friend WithEvents lblLines As System.Windows.Forms.Label
+    Friend WithEvents txtFileThreshold As clsNumberOnlyTextbox
+    Friend WithEvents lblThreshold As System.Windows.Forms.Label
+    Private WithEvents chkOpenLastFile As System.Windows.Forms.CheckBox
+    Public WithEvents txtUndoLimit As clsNumberOnlyTextbox
+    Public WithEvents lblUndoRedo As System.Windows.Forms.Label
+    Friend WithEvents gbCodeBar As System.Windows.Forms.GroupBox
+    Friend WithEvents rbCodeBarRight As System.Windows.Forms.RadioButton
+End Class
