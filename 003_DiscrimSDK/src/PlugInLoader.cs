@@ -109,7 +109,7 @@ namespace DiscrimSDK
                 {
                     if (DLLFile.EndsWith(".dll", StringComparison.InvariantCultureIgnoreCase))
                     {
-                        Assembly DLL = Assembly.LoadFile(DLLFile, Assembly.GetExecutingAssembly().Evidence);
+                        Assembly DLL = Assembly.LoadFile(DLLFile);
                         mPlugIn = FindInterface(DLL);
                         if (mPlugIn != null)
                         {

@@ -168,6 +168,16 @@ Public Class MG_NumberGutter
     End Property
 
 
+    Public Sub New()
+        InitializeComponent()
+        mDrawFormat = New StringFormat()
+        mGutterPen = New Pen(ForeColor)
+        mGutterBrush = New SolidBrush(ForeColor)
+        mBookmarks = New List(Of Integer)
+        mLinesToDraw = New List(Of LineToDraw)
+        mLineListBuffer = 1000
+    End Sub
+
     Public Sub Init(Optional lnCt As Long = -1)
         ' Any exception is swallowed. BuildGutterList detects a failed Init only by mGutterSurface
         ' still being Nothing.
@@ -229,7 +239,7 @@ Public Class MG_NumberGutter
     End Sub
 
 
-    Private Sub MG_Gutter_Control_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub MG_Gutter_Control_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint
         If mGfxBuff IsNot Nothing Then
             mGfxBuff.Render()
         End If
@@ -356,7 +366,7 @@ Public Class MG_NumberGutter
                 End If
             Next
             Dim endIdx As Integer = CInt(System.Math.Min(mLastVisibleLine + mLineListBuffer, LineCount))
-            For idx As Integer = mLastVisibleLine + 1 To endIdx
+            For idx As Integer = mLastVisibleLine To endIdx - 1
                 mLineRectangle.Y += lineheight
                 gLine.rect = mLineRectangle
                 gLine.ln = idx + 1
