@@ -7,7 +7,7 @@ Partial Class MG_ScriptContainer
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
-            If mScript IsNot Nothing Then
+            If mScript IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(mScript) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(mScript)
             End If
         End If

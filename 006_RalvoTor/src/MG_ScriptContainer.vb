@@ -55,6 +55,7 @@ Public Class MG_ScriptContainer
             ' If the Script Control cannot be created, IsInstalled becomes False and mScript stays
             ' Nothing, so every method that checks mScript does nothing.
             mScript = New MSScriptControl.ScriptControlClass()
+            AddHandler CType(mScript, MSScriptControl.DScriptControlSource_Event).Error, AddressOf Script_Error
 
             With mScript
                 .Language = "VbScript"

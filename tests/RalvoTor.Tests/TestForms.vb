@@ -32,3 +32,34 @@ Module TestForms
     End Function
 
 End Module
+
+''' <summary>Key strokes delivered to a control's window procedure, as the system would.</summary>
+Module TestKeys
+
+    Private Const WM_KEYDOWN As Integer = &H100
+    Private Const WM_KEYUP As Integer = &H101
+    Private Const WM_CHAR As Integer = &H102
+
+    Sub TypeKeys(target As Control, text As String)
+        For Each c As Char In text
+            Dim key As Integer = AscW(Char.ToUpperInvariant(c))
+            If c = ChrW(8) Then key = Keys.Back
+            SendMessage(target, WM_KEYDOWN, key)
+            SendMessage(target, WM_CHAR, AscW(c))
+            SendMessage(target, WM_KEYUP, key)
+        Next
+    End Sub
+
+    Sub PressKey(target As Control, key As Keys)
+        SendMessage(target, WM_KEYDOWN, key)
+        SendMessage(target, WM_KEYUP, key)
+    End Sub
+
+    Private Sub SendMessage(target As Control, msg As Integer, wParam As Integer)
+        Dim m = Message.Create(target.Handle, msg, New IntPtr(wParam), IntPtr.Zero)
+        Dim args As Object() = {m}
+        target.GetType().GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, args)
+        Application.DoEvents()
+    End Sub
+
+End Module
