@@ -235,7 +235,7 @@ Partial Public Class MG_CodeBar
                 .BeginUpdate()
                 .Nodes.Clear()
                 For Each sDir In psDirs
-                    sFoldername = sDir.Substring(sDir.LastIndexOf("\") + 1)
+                    sFoldername = sDir.Substring(sDir.LastIndexOf(DirectorySeparatorChar) + 1)
                     nd = New TreeNode(sFoldername, 0, 0)
                     .Nodes.Add(nd)
                     psFiles = My.Computer.FileSystem.GetFiles(sDir, FileIO.SearchOption.SearchTopLevelOnly, "*.rtf")
@@ -576,7 +576,7 @@ Partial Public Class MG_CodeBar
                 strDisplayFileName = f.Substring(0, f.LastIndexOf("."))
                 ' Drops the folder and the extension, so "C:\cfg\Mill.xml" becomes "Mill". A name
                 ' that cannot be cut is skipped.
-                strDisplayFileName = strDisplayFileName.Substring(strDisplayFileName.LastIndexOf("\") + 1)
+                strDisplayFileName = strDisplayFileName.Substring(strDisplayFileName.LastIndexOf(DirectorySeparatorChar) + 1)
                 fl.Add(strDisplayFileName)
             Catch
                 'ignore

@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The WinForms tests share one message loop thread under Mono: run them one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Shows controls on a real window and reads private state, for the tests.</summary>
 Module TestForms
 
