@@ -28,6 +28,27 @@ Module TestForms
         target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
     End Sub
 
+    ''' <summary>Closes every message box that opens while action runs, and returns their count.</summary>
+    Function CloseMessageBoxes(action As Action) As Integer
+        Dim closed As Integer = 0
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name.Contains("MessageBox") Then
+                                       closed += 1
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+        Return closed
+    End Function
+
     Function TempFolder() As String
         Dim folder = Path.Combine(Path.GetTempPath(), "rt" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)

@@ -417,9 +417,9 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("3")>  _
-        Public Property CodeBarDock() As UShort
+        Public Property CodeBarDock() As Global.System.Windows.Forms.DockStyle
             Get
-                Return CType(Me("CodeBarDock"),UShort)
+                Return CType(Me("CodeBarDock"),Global.System.Windows.Forms.DockStyle)
             End Get
             Set
                 Me("CodeBarDock") = value
@@ -1718,4 +1718,17 @@ Namespace My
 End Namespace
 
 Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.RalvoTor.My.MySettings
+            Get
+                Return Global.RalvoTor.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
