@@ -40,7 +40,7 @@ Public Class clsUtils
     Public Shared Sub LoadImageList(ByVal il As ImageList, ByVal folder As String, ByVal pattern As String)
         If Not Directory.Exists(folder) Then Exit Sub
         For Each f As String In Directory.GetFiles(folder, pattern)
-            il.Images.Add(Path.GetFileNameWithoutExtension(f), Image.FromFile(f))
+            il.Images.Add(Path.GetFileNameWithoutExtension(f), Image.FromFile(Path.GetFullPath(f)))
         Next
     End Sub
 

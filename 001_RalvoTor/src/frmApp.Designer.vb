@@ -1047,7 +1047,7 @@ Partial Class frmApp
         'CodeBar
         '
         Me.CodeBar.CodeTreeUpToDate = False
-        Me.CodeBar.DisplayMode = MG_CodeBar.enDisplayMode.All_Blocks
+        Me.CodeBar.DisplayMode = MG_CodeBar.enDisplayMode.CodeFragment
         Me.CodeBar.Dock = System.Windows.Forms.DockStyle.Left
         Me.DiscrimHelp.SetHelpKeyword(Me.CodeBar, "HTML\CodeBar.htm")
         Me.DiscrimHelp.SetHelpNavigator(Me.CodeBar, System.Windows.Forms.HelpNavigator.Topic)
@@ -1105,5 +1105,63 @@ Partial Class frmApp
         Me.PerformLayout()
 
     End Sub
+
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents MDImenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents barFile2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents barFile3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents barFile4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRecentFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents barFile5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUndo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bar4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCutLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCutToEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPasteLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bar5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bar8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents barView1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCodes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuModes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainToolBarVisible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUserToolBarVisible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStatusBarVisible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuScheme As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMacro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMacroProccs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRunFromFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResetMacro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTileCascade As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTileVert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTileHoriz As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpContents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripPanelTop As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents ToolStripMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents rmbToolbars As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripPanelLeft As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents ToolStripPanelRight As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents ToolStripUser As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripPanelBottom As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents ImageListMain As System.Windows.Forms.ImageList
 
 End Class

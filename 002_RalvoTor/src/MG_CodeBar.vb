@@ -545,7 +545,7 @@ Partial Public Class MG_CodeBar
                 ' Each image key is the file name without its extension. Template nodes refer to
                 ' images by this key through ImageKey.
                 refName = sName.Substring(0, sName.LastIndexOf("."c))
-                ilCodeTree.Images.Add(refName, Image.FromFile(f))
+                ilCodeTree.Images.Add(refName, Image.FromFile(GetFullPath(f)))
             Next
         Catch ex As Exception
             RaiseEvent StatusChanged(Me, ex.Message)

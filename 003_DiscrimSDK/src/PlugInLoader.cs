@@ -117,7 +117,7 @@ namespace DiscrimSDK
                             string imageFile = DLLFile.Substring(0, DLLFile.LastIndexOf('.')) + ".png";
                             if (System.IO.File.Exists(imageFile))
                             {
-                                image = (Bitmap)Image.FromFile(imageFile);
+                                image = (Bitmap)Image.FromFile(Path.GetFullPath(imageFile));
                             }
 
                             mPlugIn.Name = DLL.GetName().Name;

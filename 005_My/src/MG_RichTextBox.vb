@@ -241,6 +241,12 @@ Public Class MG_RichTextBox
         rangeEnd = If(lastLine >= LineCount, TextLength, GetFirstCharIndexFromLine(lastLine))
     End Sub
 
+    ''' <summary>The position of a character; Point.Empty for an index outside the text.</summary>
+    Public Overrides Function GetPositionFromCharIndex(ByVal index As Integer) As Point
+        If index < 0 OrElse index > TextLength Then Return Point.Empty
+        Return MyBase.GetPositionFromCharIndex(index)
+    End Function
+
     ''' <summary>Length of the line holding charIndex, without its line break.</summary>
     Public Function GetLineLength(ByVal charIndex As Integer) As Integer
         Dim line As Integer = GetLineFromCharIndex(charIndex)

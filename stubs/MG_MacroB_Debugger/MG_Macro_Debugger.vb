@@ -83,7 +83,7 @@ Public Class MG_Macro_Debugger
     Public Sub LoadImageList(ByVal folder As String, ByVal pattern As String)
         If Not Directory.Exists(folder) Then Exit Sub
         For Each f As String In Directory.GetFiles(folder, pattern)
-            mImages.Images.Add(Path.GetFileNameWithoutExtension(f), Image.FromFile(f))
+            mImages.Images.Add(Path.GetFileNameWithoutExtension(f), Image.FromFile(Path.GetFullPath(f)))
         Next
     End Sub
 

@@ -1732,3 +1732,19 @@ Namespace My
         End Property
     End Module
 End Namespace
+
+Namespace My
+
+    Partial Friend NotInheritable Class MySettings
+        ''' <summary>
+        ''' Mono writes a setting that was never read as an empty value, so every setting is read
+        ''' before saving.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each setting As Global.System.Configuration.SettingsProperty In Properties
+                Dim value As Object = Me(setting.Name)
+            Next
+            MyBase.Save()
+        End Sub
+    End Class
+End Namespace
