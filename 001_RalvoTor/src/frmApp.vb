@@ -195,6 +195,17 @@ Partial Friend Class frmApp
 
     Private Sub frmApp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         mLog = clsLogger.Instance(IO.Path.Combine(LogPath, "ErrorLog.xml"))
+        Try
+            LoadLayout()
+        Catch ex As Exception
+            mLog.LogError(ex)
+        End Try
+        lblStatus.Text = My.Resources.msgReady
+        UpdateEditState()
+    End Sub
+
+    ''' <summary>Window, CodeBar, toolbars and menus as the settings and data folders have them.</summary>
+    Private Sub LoadLayout()
         Location = My.Settings.MDIWindowLocation
         Size = My.Settings.MDIWindowSize
         If My.Settings.WindowState = FormWindowState.Maximized Then WindowState = FormWindowState.Maximized
@@ -232,9 +243,6 @@ Partial Friend Class frmApp
         mShortcuts.ApplyTo(MDImenu.Items)
         LoadPlugIns()
         LoadMacros()
-
-        lblStatus.Text = My.Resources.msgReady
-        UpdateEditState()
     End Sub
 
     ''' <summary>The files named on the command line, and the last ones when OpenLastFile is set.</summary>
@@ -333,6 +341,9 @@ Partial Friend Class frmApp
             item.DisplayStyle = My.Settings.TextOnButtons2
             item.TextImageRelation = My.Settings.TextImageRelation2
         Next
+        ' Mono's tool strip panel does not move a strip aside for its neighbour, so the quick
+        ' search bar starts where the main bar ends.
+        ToolStripQuickFind.Left = ToolStripMain.Left + ToolStripMain.PreferredSize.Width
         frmToolbarManager.RestoreToolStrip(ToolStripMain)
         frmToolbarManager.RestoreToolStrip(ToolStripUser)
         frmToolbarManager.RestoreToolStrip(ToolStripQuickFind)

@@ -17,7 +17,9 @@ Module TestForms
     Function PrivateField(target As Object, name As String) As Object
         Dim t As Type = target.GetType()
         Do
-            Dim f = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            ' A WithEvents field is kept in a field named with a leading underscore.
+            Dim f = If(t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public),
+                       t.GetField("_" & name, BindingFlags.Instance Or BindingFlags.NonPublic))
             If f IsNot Nothing Then Return f.GetValue(target)
             t = t.BaseType
         Loop While t IsNot Nothing
