@@ -341,9 +341,7 @@ Partial Friend Class frmApp
             item.DisplayStyle = My.Settings.TextOnButtons2
             item.TextImageRelation = My.Settings.TextImageRelation2
         Next
-        ' Mono's tool strip panel does not move a strip aside for its neighbour, so the quick
-        ' search bar starts where the main bar ends.
-        ToolStripQuickFind.Left = ToolStripMain.Left + ToolStripMain.PreferredSize.Width
+        FitToolStrips()
         frmToolbarManager.RestoreToolStrip(ToolStripMain)
         frmToolbarManager.RestoreToolStrip(ToolStripUser)
         frmToolbarManager.RestoreToolStrip(ToolStripQuickFind)
@@ -352,11 +350,23 @@ Partial Friend Class frmApp
                 item.Visible = CBool(item.Tag)
             Next
         Next
+        FitToolStrips()
         mnuMainToolBarVisible.Checked = ToolStripMain.Visible
         mnuUserToolBarVisible.Checked = ToolStripUser.Visible
         mnuQuickFindBarVisible.Checked = ToolStripQuickFind.Visible
         statBar.Visible = My.Settings.StatusBarVisible
         mnuStatusBarVisible.Checked = statBar.Visible
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the bars to their buttons, which Mono's tool strip panels do not do once they are laid
+    ''' out, and starts the quick search bar where the main bar ends.
+    ''' </summary>
+    Private Sub FitToolStrips()
+        For Each strip As ToolStrip In {ToolStripMain, ToolStripUser, ToolStripQuickFind}
+            strip.Size = strip.PreferredSize
+        Next
+        If ToolStripQuickFind.Parent Is ToolStripMain.Parent Then ToolStripQuickFind.Left = ToolStripMain.Right
     End Sub
 
     Private Sub mnuCustomize_Click(sender As Object, e As EventArgs) Handles mnuCustomize.Click
@@ -366,6 +376,7 @@ Partial Friend Class frmApp
                                Using dlg As New frmToolbarManager(strip)
                                    dlg.ShowDialog(Me)
                                End Using
+                               FitToolStrips()
                            End Sub)
     End Sub
 

@@ -94,7 +94,14 @@ Friend Class frmEditor
     End Property
 
     Private Sub UpdateTitle()
-        Text = DisplayName & If(mDirty, " *", "")
+        Dim title As String = DisplayName & If(mDirty, " *", "")
+        If Text = title Then Exit Sub
+        Text = title
+        ' Mono repaints an MDI child's caption only when its size changes.
+        If IsMdiChild AndAlso WindowState = FormWindowState.Normal Then
+            Width += 1
+            Width -= 1
+        End If
     End Sub
 
     ''' <summary>Loads the file; a reload is one undo step back to the text before it.</summary>

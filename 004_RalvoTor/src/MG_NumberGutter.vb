@@ -366,7 +366,7 @@ Public Class MG_NumberGutter
                 End If
             Next
             Dim endIdx As Integer = CInt(System.Math.Min(mLastVisibleLine + mLineListBuffer, LineCount))
-            For idx As Integer = mLastVisibleLine To endIdx - 1
+            For idx As Integer = Math.Max(mLastVisibleLine, mFirstVisibleLine + 1) To endIdx - 1
                 mLineRectangle.Y += lineheight
                 gLine.rect = mLineRectangle
                 gLine.ln = idx + 1

@@ -43,7 +43,7 @@ Public Class NumberGutterTests
 
     <Fact>
     Public Sub NumbersTheVisibleLinesAndMarksABookmark()
-        Dim box As New RichTextBox With {.Left = 40, .Width = 400, .Height = 200}
+        Dim box As New MG_RichTextBox With {.Left = 40, .Width = 400, .Height = 200}
         box.Text = String.Join(vbLf, Enumerable.Range(1, 40).Select(Function(i) "N" & i & " G01 X" & i))
         Dim gutter As New MG_NumberGutter With {.Height = 200, .BookmarkColor = Color.Red}
         Dim frm = ShowOn(gutter, box)
@@ -63,6 +63,11 @@ Public Class NumberGutterTests
             Assert.Equal(Enumerable.Range(1, 40).Select(Function(i) CLng(i)), numbers)
             Assert.Equal({CLng(3)}, marked)
             Assert.True(gutter.Width > 0)
+
+            box.Text = "G01 X1"
+            gutter.LineCount = 1
+            gutter.BuildGutterList(box, 0, 0)
+            Assert.Equal(1, CType(PrivateField(gutter, "mLinesToDraw"), IList).Count)
         Finally
             frm.Close()
         End Try

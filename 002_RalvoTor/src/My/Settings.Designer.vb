@@ -184,12 +184,12 @@ Namespace My
 
     Partial Friend NotInheritable Class MySettings
         ''' <summary>
-        ''' Mono writes a setting that was never read as an empty value, so every setting is read
-        ''' before saving.
+        ''' Mono writes a user setting that was never changed as an empty value, so every one is
+        ''' set to its own value before saving.
         ''' </summary>
         Public Overrides Sub Save()
             For Each setting As Global.System.Configuration.SettingsProperty In Properties
-                Dim value As Object = Me(setting.Name)
+                If setting.Attributes(GetType(Global.System.Configuration.UserScopedSettingAttribute)) IsNot Nothing Then Me(setting.Name) = Me(setting.Name)
             Next
             MyBase.Save()
         End Sub
