@@ -61,6 +61,44 @@ Friend Class clsPagePrinter
     Dim mRegexWords As Regex 'Regex object to divide words (and also spaces)
 #End Region
 
+    ''' <summary>
+    ''' Lays out pages inside marginBounds on gfx. The gutter is as wide as the largest line
+    ''' number (lineCount) when line numbers print, and numbering starts at firstLineNumber.
+    ''' Header and footer take one and a half gutter-font lines each when they are turned on.
+    ''' </summary>
+    Public Sub New(ByVal gfx As Graphics, ByVal marginBounds As RectangleF, ByVal gutterFont As Font, ByVal gutterForeColor As Color, ByVal lineCount As Integer,
+                   ByVal firstLineNumber As Integer, ByVal printLineNumbers As Boolean, ByVal print2Columns As Boolean, ByVal indent As Single)
+        g = gfx
+        mDrawFormat = New StringFormat(StringFormat.GenericTypographic)
+        mDrawFormat.FormatFlags = StringFormatFlags.MeasureTrailingSpaces Or StringFormatFlags.NoWrap
+        mLineNumberFormat = New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+        mPrnWords = New List(Of PrnWord)
+        mPrnLines = New List(Of PrnLine)
+        mCurPrintBrush = New SolidBrush(Color.Black)
+        mDefaultPen = New Pen(Color.Black)
+        mMarginRectangle = marginBounds
+        mPageRectangle = marginBounds
+        mGutterFont = gutterFont
+        mGutterForeColor = gutterForeColor
+        mCurFont = New Font(gutterFont.FontFamily, gutterFont.Size)
+        mHeaderFooterHeight = gutterFont.GetHeight(g) * 1.5F
+        mLineNumberPadding = New String("0"c, Math.Max(lineCount, 1).ToString().Length)
+        mPrintLineNumbers = printLineNumbers
+        mPrint2Columns = print2Columns
+        mIndent = indent
+        ' The wrap arrow needs 12 units beside the number.
+        If printLineNumbers Then mGutterRectangle.Width = g.MeasureString(mLineNumberPadding, gutterFont).Width + 12
+        mColumnRectangle = New RectangleF(marginBounds.X, marginBounds.Y, If(print2Columns, marginBounds.Width / 2, marginBounds.Width), marginBounds.Height)
+        mHeaderRectangle = New RectangleF(marginBounds.X, marginBounds.Y, marginBounds.Width, 0)
+        mFooterRectangle = New RectangleF(marginBounds.X, marginBounds.Bottom - mHeaderFooterHeight, marginBounds.Width, 0)
+        mRegexWords = New Regex("\S+\s*|\s+")
+        mLineNumber = firstLineNumber
+        mCurPage = 1
+        mHeaderText = ""
+        mFooterText = ""
+        mWatermarkText = ""
+    End Sub
+
 #Region "Properties"
     Public Property WatermarkText() As String
         Get

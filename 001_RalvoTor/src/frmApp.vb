@@ -988,6 +988,50 @@ Partial Friend Class frmApp
 
 #End Region
 
+#Region "Find and print"
+
+    Private mSearchDialog As frmSearchReplace
+    Private mSearchEditor As frmEditor
+
+    ''' <summary>
+    ''' The find dialog, shown and bound to the document and its scheme. It is bound again only
+    ''' for another document or a new dialog, so Find Next goes on from the last match.
+    ''' </summary>
+    Private Function SearchDialog(ByVal editor As frmEditor) As frmSearchReplace
+        Dim dlg As frmSearchReplace = frmSearchReplace.Instance()
+        If dlg IsNot mSearchDialog OrElse editor IsNot mSearchEditor Then
+            dlg.Scheme = editor.Scheme
+            dlg.ActiveDocument = editor
+            mSearchDialog = dlg
+            mSearchEditor = editor
+        End If
+        If Not dlg.Visible Then dlg.Show(Me)
+        Return dlg
+    End Function
+
+    Private Sub mnuFind_Click(sender As Object, e As EventArgs) Handles mnuFind.Click
+        RunOnEditor(sender, Sub(editor) SearchDialog(editor).Activate())
+    End Sub
+
+    Private Sub mnuFindNext_Click(sender As Object, e As EventArgs) Handles mnuFindNext.Click
+        RunOnEditor(sender, Sub(editor) SearchDialog(editor).btnFindNext.PerformClick())
+    End Sub
+
+    Private Sub mnuReplace_Click(sender As Object, e As EventArgs) Handles mnuReplace.Click
+        RunOnEditor(sender, Sub(editor) SearchDialog(editor).Replace())
+    End Sub
+
+    ''' <summary>Print and Print Setup both open the print dialog, which has its own page setup.</summary>
+    Private Sub mnuPrint_Click(sender As Object, e As EventArgs) Handles mnuPrint.Click, mnuPrintSetup.Click
+        RunOnEditor(sender, Sub(editor)
+                                Using dlg As New frmPrint(editor)
+                                    dlg.ShowDialog(Me)
+                                End Using
+                            End Sub)
+    End Sub
+
+#End Region
+
 #Region "Tools"
 
     ''' <summary>Removes what the JunkFilter expression matches, as one undo step.</summary>

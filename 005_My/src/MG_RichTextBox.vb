@@ -40,6 +40,7 @@ Public Class MG_RichTextBox
     Private mUndoDataFolder As String = Path.Combine(Application.StartupPath, "UndoData") & Path.DirectorySeparatorChar
 
     Private mLockCount As Integer
+    Private mSelectionMovedWhileLocked As Boolean
     Private mSavedTopChar As Integer
     Private mSavedSelStart As Integer
     Private mSavedSelLength As Integer
@@ -134,15 +135,45 @@ Public Class MG_RichTextBox
 
 #Region "Drawing lock, scroll and caret"
 
+    ''' <summary>The number of characters selected; Mono's own count takes each line break as two.</summary>
+    Public Overrides Property SelectionLength As Integer
+        Get
+            If MyBase.SelectionLength = 0 Then Return 0
+            Return SelectedText.Length
+        End Get
+        Set(ByVal value As Integer)
+            MyBase.SelectionLength = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Selects the range with one SelectionChanged once start and length are both set; Mono raises
+    ''' it when the start moves, before the length is applied.
+    ''' </summary>
+    Public Shadows Sub [Select](ByVal start As Integer, ByVal length As Integer)
+        Lock()
+        MyBase.Select(start, length)
+        UnLock()
+    End Sub
+
+    ''' <summary>Freezes the box: no painting and no SelectionChanged until UnLock.</summary>
     Public Sub Lock()
         mLockCount += 1
     End Sub
 
-    ''' <summary>Ends a Lock and repaints; does nothing when the box is not locked.</summary>
+    ''' <summary>
+    ''' Ends a Lock and repaints, with one SelectionChanged if the selection moved meanwhile; does
+    ''' nothing when the box is not locked.
+    ''' </summary>
     Public Sub UnLock()
         If mLockCount = 0 Then Exit Sub
         mLockCount -= 1
-        If mLockCount = 0 Then Invalidate()
+        If mLockCount > 0 Then Exit Sub
+        Invalidate()
+        If mSelectionMovedWhileLocked Then
+            mSelectionMovedWhileLocked = False
+            OnSelectionChanged(EventArgs.Empty)
+        End If
     End Sub
 
     Public Sub SaveScroll()
@@ -436,7 +467,11 @@ Public Class MG_RichTextBox
             mPrevSelStart = SelectionStart
             mPrevSelLength = SelectionLength
         End If
-        MyBase.OnSelectionChanged(e)
+        If mLockCount > 0 Then
+            mSelectionMovedWhileLocked = True
+        Else
+            MyBase.OnSelectionChanged(e)
+        End If
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean

@@ -8,6 +8,7 @@ Public Class ProgramTests
 
     Public Sub New()
         InitPaths()
+        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
         ' The test host is not the program's folder, so its data is copied from the tests' own.
         clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
         mApp = New frmApp()
