@@ -1034,6 +1034,31 @@ Partial Friend Class frmApp
 
 #Region "Tools"
 
+    ''' <summary>Options, then what they changed: CodeBar, navigator templates, schemes, Send To, keys.</summary>
+    Private Sub mnuOptions_Click(sender As Object, e As EventArgs) Handles mnuOptions.Click
+        RunCommand(sender, Sub()
+                               Using dlg As New frmSetup(mShortcuts)
+                                   dlg.ShowDialog(Me)
+                               End Using
+                               ApplySettings()
+                           End Sub)
+    End Sub
+
+    Private Sub ApplySettings()
+        CodeBar.Dock = My.Settings.CodeBarDock
+        Splitter.Dock = My.Settings.CodeBarDock
+        CodeBar.SettingsFolder = NavigatorSettingsFolder
+        LoadSchemeMenu()
+        LoadSendToMenu()
+        mShortcuts.ApplyTo(MDImenu.Items)
+        For Each editor As frmEditor In MdiChildren.OfType(Of frmEditor)()
+            editor.RTB1.MaxUndo = My.Settings.MaxUndo
+            editor.GutterVisible = My.Settings.GutterVisible
+            editor.LoadScheme(editor.Scheme.Name)
+        Next
+    End Sub
+
+
     ''' <summary>Removes what the JunkFilter expression matches, as one undo step.</summary>
     Friend Sub FilterJunk(ByVal editor As frmEditor)
         lblStatus.Text = My.Resources.msgFilterJunk

@@ -92,6 +92,7 @@ Partial Friend Class frmSetup
             chkOpenLastFile.Checked = My.Settings.OpenLastFile
             txtFileThreshold.Text = My.Settings.LargeFileThreshold.ToString
             txtHighlightMatchThreshold.Text = My.Settings.MaxHighlights.ToString
+            txtUndoLimit.Text = My.Settings.MaxUndo.ToString
             chkShowLineNumbers.Checked = My.Settings.GutterVisible
             chkMaximizeChildWindows.Checked = My.Settings.MaximizeChildWindows
             chkAutoFormatting.Checked = My.Settings.AutoColorizeDocument
@@ -260,7 +261,7 @@ Partial Friend Class frmSetup
                 Dim key As String = IO.Path.GetFileNameWithoutExtension(fname)
                 ' The images get the same key as their tree nodes, so each node shows its own
                 ' picture. Image.FromFile keeps the bitmap file open while the image lives.
-                imgLstCodeNavigator.Images.Add(key, Image.FromFile(fname))
+                imgLstCodeNavigator.Images.Add(key, Image.FromFile(IO.Path.GetFullPath(fname)))
                 With tvNavAvailableImages.Nodes
                     .Add(key, key, key, key)
                 End With

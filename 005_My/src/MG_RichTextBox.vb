@@ -54,6 +54,9 @@ Public Class MG_RichTextBox
     Public Sub New()
         MyBase.New()
         LineCountDirty = True
+        ' Mono drops the formatting of text that was set before the handle existed, for example
+        ' in a tab page not shown yet, so the handle is made at once.
+        CreateHandle()
     End Sub
 
     Public Sub New(ByVal container As IContainer)
