@@ -25,6 +25,7 @@ Friend Class frmEditor
     Private mDirty As Boolean
     Private mColorByMode As Boolean
     Private mBulkUpdate As Boolean
+    Private mColoring As Boolean
     Private mUntitled As String
     Private ReadOnly mScheme As New clsColorScheme
     Private ReadOnly mBookmarks As New List(Of clsBookmark)
@@ -331,6 +332,7 @@ Friend Class frmEditor
         RTB1.AllowApply = False
         RTB1.Lock()
         RTB1.SaveScrollAndCursor(True)
+        mColoring = True
         Try
             Dim text As String = RTB1.Text
             Dim pos As Integer = start
@@ -344,6 +346,7 @@ Friend Class frmEditor
             Next
         Finally
             RTB1.RestoreScrollAndCursor()
+            mColoring = False
             RTB1.UnLock()
             RTB1.AllowApply = allowApply
         End Try
@@ -373,6 +376,8 @@ Friend Class frmEditor
     End Sub
 
     Private Sub RTB1_VScroll(sender As Object, e As EventArgs) Handles RTB1.VScroll, RTB1.Resize
+        ' Selecting runs while colouring scrolls the box under Mono; those scrolls colour nothing.
+        If mColoring Then Exit Sub
         ColorVisibleRangeText(False, True)
         ScrollSiblingsIfEnabled()
     End Sub

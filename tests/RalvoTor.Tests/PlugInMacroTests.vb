@@ -1,0 +1,77 @@
+Imports RalvoTor
+
+''' <summary>The sample plug-in and the macros, reached from the main window's menus.</summary>
+Public Class PlugInMacroTests
+    Implements IDisposable
+
+    Private ReadOnly mApp As frmApp
+    ' The program's settings; MG_CodeBar has a settings class of the same name.
+    Private ReadOnly mSettings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+    Private ReadOnly mAllowPlugIns As Boolean = mSettings.AllowPlugIns
+
+    Public Sub New()
+        InitPaths()
+        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
+        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        ' The sample plug-in is copied next to the tests at build time, as it is next to the program.
+        PlugInsFolder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PlugIns") & Path.DirectorySeparatorChar
+        ScriptFolder = TempFolder() & Path.DirectorySeparatorChar
+        File.WriteAllText(ScriptFolder & "Main.vbs",
+            "Sub Upper()" & vbLf & "  Application.SelText = UCase(Application.SelText)" & vbLf & "End Sub" & vbLf &
+            "Sub Fails()" & vbLf & "  Err.Raise(5)" & vbLf & "End Sub")
+        mSettings.AllowPlugIns = True
+        mApp = New frmApp()
+        mApp.Show()
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mSettings.AllowPlugIns = mAllowPlugIns
+        For Each editor As frmEditor In mApp.MdiChildren.OfType(Of frmEditor)()
+            editor.Dirty = False
+        Next
+        mApp.Close()
+        mApp.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SamplePlugInGetsAMenuItemAndInsertsItsCodeAtTheCaret()
+        Dim editor = CType(mApp.NewDocument(), frmEditor)
+        editor.RTB1.Text = "M30"
+        editor.RTB1.Select(0, 0)
+        Dim item = mApp.mnuPlugIns.DropDownItems.OfType(Of ToolStripMenuItem).Single()
+        Assert.True(mApp.mnuPlugIns.Enabled)
+        Assert.Equal("MyPlugIn", item.Text)
+        Assert.Equal(Keys.F12, item.ShortcutKeys)
+
+        item.PerformClick()
+        Application.DoEvents()
+        Dim plugInForm = Application.OpenForms.Cast(Of Form).Single(Function(f) f.GetType().Name = "MyForm")
+        Try
+            CType(PrivateField(plugInForm, "btnGenerate"), Button).PerformClick()
+            Application.DoEvents()
+            Assert.StartsWith("G0 X-5.0 Y3", editor.RTB1.Text)
+            Assert.EndsWith("G0 Z2.0" & vbLf & "M30", editor.RTB1.Text.Replace(vbCr, ""))
+            Assert.True(editor.Dirty)
+            Assert.Equal({"Replace", "PlugIn operation"}, editor.RTB1.UndoActions)
+        Finally
+            plugInForm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MacroProceduresRunOnTheActiveDocumentAndErrorsAreShown()
+        Dim editor = CType(mApp.NewDocument(), frmEditor)
+        editor.RTB1.Text = "g01 x10"
+        editor.RTB1.Select(4, 3)
+        Assert.True(mApp.mnuMacro.Enabled)
+        Dim names = mApp.mnuMacroProccs.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text)
+        Assert.Equal({"Upper", "Fails"}, names)
+
+        mApp.mnuMacroProccs.DropDownItems(0).PerformClick()
+        Assert.Equal("g01 X10", editor.RTB1.Text)
+        Assert.Equal(1, CloseMessageBoxes(Sub() mApp.mnuMacroProccs.DropDownItems(1).PerformClick()))
+        Assert.Equal("g01 X10", editor.RTB1.Text)
+    End Sub
+
+End Class
