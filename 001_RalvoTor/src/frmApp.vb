@@ -9,6 +9,7 @@ Imports DiscrimSDK.DiscrimApp.API
 Imports DiscrimSDK.DiscrimApp.API.Interfaces
 
 Imports MG_Gutter_Control
+Imports System.Text.RegularExpressions
 
 
 Partial Friend Class frmApp
@@ -1072,6 +1073,87 @@ Partial Friend Class frmApp
 
     Private Sub mnuJunkFilter_Click(sender As Object, e As EventArgs) Handles mnuJunkFilter.Click
         RunOnEditor(sender, Sub(editor) FilterJunk(editor))
+    End Sub
+
+    ''' <summary>Replaces the selection, or the document when nothing is selected, by transform's result, as one undo step.</summary>
+    Friend Sub TransformText(ByVal editor As frmEditor, ByVal description As String, ByVal transform As Func(Of String, String))
+        Dim whole As Boolean = editor.RTB1.SelectionLength = 0
+        Dim source As String = If(whole, editor.RTB1.Text, editor.RTB1.SelectedText)
+        Dim result As String = transform(source)
+        If result = source OrElse Not editor.BeginBulkUpdate(description, True) Then Exit Sub
+        If whole Then editor.AllText = result Else editor.RTB1.SelectedText = result
+        editor.EndBulkUpdate(True)
+    End Sub
+
+    ''' <summary>Takes the spaces out between the characters of each line; comments keep theirs.</summary>
+    Friend Shared Function RemoveSpaces(ByVal text As String) As String
+        Return Regex.Replace(text, "\([^)\n]*\)?|[^(\n]+", Function(part) If(part.Value.StartsWith("("), part.Value, Regex.Replace(part.Value, My.Resources.regContractSpaces, "$1")))
+    End Function
+
+    ''' <summary>Puts one space between the NC words of each line; what is not a word stays as it is.</summary>
+    Friend Shared Function AddSpaces(ByVal text As String) As String
+        Return String.Join(ControlChars.Lf, text.Split(ControlChars.Lf).Select(
+            Function(line)
+                Dim pieces As New List(Of String)
+                Dim done As Integer = 0
+                line = RemoveSpaces(line)
+                For Each word As Match In Regex.Matches(line, My.Resources.datRegexNcWords)
+                    If word.Index > done Then pieces.Add(line.Substring(done, word.Index - done).Trim())
+                    pieces.Add(word.Value)
+                    done = word.Index + word.Length
+                Next
+                If done < line.Length Then pieces.Add(line.Substring(done).Trim())
+                Return String.Join(" ", pieces.Where(Function(piece) piece.Length > 0))
+            End Function))
+    End Function
+
+    Private Sub mnuAddSpaces_Click(sender As Object, e As EventArgs) Handles mnuAddSpaces.Click
+        RunOnEditor(sender, Sub(editor) TransformText(editor, My.Resources.undo_AddSpaces, AddressOf AddSpaces))
+    End Sub
+
+    Private Sub mnuRemoveSpaces_Click(sender As Object, e As EventArgs) Handles mnuRemoveSpaces.Click
+        RunOnEditor(sender, Sub(editor) TransformText(editor, My.Resources.undo_RemoveSpaces, AddressOf RemoveSpaces))
+    End Sub
+
+    Private Sub mnuRenumber_Click(sender As Object, e As EventArgs) Handles mnuRenumber.Click
+        RunOnEditor(sender, Sub(editor)
+                                Using dlg As New frmRenumber
+                                    If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                                    lblStatus.Text = My.Resources.msgRenumbering
+                                    TransformText(editor, My.Resources.undo_Renumber, AddressOf dlg.RenumberText)
+                                    lblStatus.Text = My.Resources.msgReady
+                                End Using
+                            End Sub)
+    End Sub
+
+    Private Sub mnuOperate_Click(sender As Object, e As EventArgs) Handles mnuOperate.Click
+        RunOnEditor(sender, Sub(editor)
+                                Using dlg As New frmOperate
+                                    If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                                    lblStatus.Text = My.Resources.msgOperateOperating
+                                    TransformText(editor, My.Resources.undo_Operate, AddressOf dlg.OperateText)
+                                    lblStatus.Text = My.Resources.msgOperateResults
+                                End Using
+                            End Sub)
+    End Sub
+
+    ''' <summary>Runs DiffProgram with the active document (its unsaved text in a temporary file) and a chosen file.</summary>
+    Private Sub mnuCompare_Click(sender As Object, e As EventArgs) Handles mnuCompare.Click
+        RunOnEditor(sender, Sub(editor)
+                                If My.Settings.DiffProgram.Trim().Length = 0 Then
+                                    MessageBox.Show(My.Resources.msgCompareProgramNotComfigured, Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
+                                End If
+                                Using dlg As New OpenFileDialog With {.Title = My.Resources.tipCompare}
+                                    If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                                    Dim current As String = editor.FileName
+                                    If current.Length = 0 OrElse editor.Dirty Then
+                                        current = IO.Path.Combine(IO.Path.GetTempPath(), editor.DisplayName)
+                                        IO.File.WriteAllText(current, editor.RTB1.Text)
+                                    End If
+                                    Process.Start(My.Settings.DiffProgram, """" & current & """ """ & dlg.FileName & """")
+                                End Using
+                            End Sub)
     End Sub
 
 #End Region

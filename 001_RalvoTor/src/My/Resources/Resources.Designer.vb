@@ -192,7 +192,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to [ABCDFGHIJKMRSTXYZabcdfghijkmrstxyz][-+]?[.\d]+|[;].*|[O]\d+.?.*|[Mm]\d+.?.*|{.*}|\(.*\)|N\d+.?.*.
+        '''  Looks up a localized string similar to [ABCDFGHIJKMRSTXYZabcdfghijkmrstxyz][-+]?[.\d]+|[;].*|[O]\d+.?.*|[Mm]\d+.?.*|{.*}|\(.*\)|N\d+.
         '''</summary>
         Friend ReadOnly Property datRegexNcWords() As String
             Get
@@ -210,7 +210,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to (?!(N[-+]?[0-9]*\.?[0-9]+\.?))(N[-+]?[0-9]*\.?[0-9]+).
+        '''  Looks up a localized string similar to (?&lt;!(N[-+]?[0-9]*\.?[0-9]+\.?))(N[-+]?[0-9]*\.?[0-9]+).
         '''</summary>
         Friend ReadOnly Property datRegExSeqNumberMatch() As String
             Get
