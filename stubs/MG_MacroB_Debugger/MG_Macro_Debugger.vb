@@ -45,7 +45,7 @@ Public Class MG_Macro_Debugger
     Public Event OnEvalError(ByVal sender As System.Object, ByVal filename As String, ByVal ex As EvalException)
 
     Private WithEvents tvParse As New TreeView With {.Dock = DockStyle.Fill, .HideSelection = False}
-    Private WithEvents tsbRefresh As New ToolStripButton("Refresh")
+    Private WithEvents btnRefresh As New Button With {.Text = "Refresh", .Dock = DockStyle.Top}
     Private ReadOnly mImages As New ImageList
     Private mSelecting As Boolean
 
@@ -62,7 +62,7 @@ Public Class MG_Macro_Debugger
     Public Sub New()
         tvParse.ImageList = mImages
         Controls.Add(tvParse)
-        Controls.Add(New ToolStrip(tsbRefresh))
+        Controls.Add(btnRefresh)
     End Sub
 
     Public ReadOnly Property SequentialBlockOutputLength As Integer
@@ -132,7 +132,7 @@ Public Class MG_Macro_Debugger
     Public Sub SelectNodeByOutputPos(ByVal pos As Integer)
     End Sub
 
-    Private Sub tsbRefresh_Click(sender As Object, e As EventArgs) Handles tsbRefresh.Click
+    Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         RaiseEvent OnRefreshClick(Me)
     End Sub
 

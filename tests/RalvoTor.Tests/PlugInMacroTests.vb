@@ -74,4 +74,19 @@ Public Class PlugInMacroTests
         Assert.Equal("g01 X10", editor.RTB1.Text)
     End Sub
 
+    <Fact>
+    Public Sub MacroBRefreshLoadsTheActiveDocumentAndABlockSelectsItsLine()
+        Dim editor = CType(mApp.NewDocument(), frmEditor)
+        editor.RTB1.Text = "#100=1" & vbLf & "G01 X#100"
+        mApp.mnuMacroParser.PerformClick()
+        Dim debugger = mApp.CodeBar.MG_MacroB
+        CType(PrivateField(debugger, "btnRefresh"), Button).PerformClick()
+        Dim tree = CType(PrivateField(debugger, "tvParse"), TreeView)
+        Dim program = tree.Nodes.Cast(Of TreeNode).Single()
+        Assert.Equal({"#100=1", "G01 X#100"}, program.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+
+        tree.SelectedNode = program.Nodes(1)
+        Assert.Equal("G01 X#100", editor.RTB1.SelectedText)
+    End Sub
+
 End Class
