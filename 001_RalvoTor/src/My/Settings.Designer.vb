@@ -1732,19 +1732,3 @@ Namespace My
         End Property
     End Module
 End Namespace
-
-Namespace My
-
-    Partial Friend NotInheritable Class MySettings
-        ''' <summary>
-        ''' Mono writes a user setting that was never changed as an empty value, so every one is
-        ''' set to its own value before saving.
-        ''' </summary>
-        Public Overrides Sub Save()
-            For Each setting As Global.System.Configuration.SettingsProperty In Properties
-                If setting.Attributes(GetType(Global.System.Configuration.UserScopedSettingAttribute)) IsNot Nothing Then Me(setting.Name) = Me(setting.Name)
-            Next
-            MyBase.Save()
-        End Sub
-    End Class
-End Namespace
