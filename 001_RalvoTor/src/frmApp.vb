@@ -1063,21 +1063,19 @@ Partial Friend Class frmApp
     ''' <summary>Removes what the JunkFilter expression matches, as one undo step.</summary>
     Friend Sub FilterJunk(ByVal editor As frmEditor)
         lblStatus.Text = My.Resources.msgFilterJunk
-        Dim filtered As String = System.Text.RegularExpressions.Regex.Replace(editor.RTB1.Text, My.Settings.JunkFilter, "")
-        If filtered = editor.RTB1.Text Then Exit Sub
-        If editor.BeginBulkUpdate(My.Resources.tipJunkFilter, True) Then
-            editor.AllText = filtered
-            editor.EndBulkUpdate(True)
-        End If
+        TransformText(editor, My.Resources.tipJunkFilter, Function(text) Regex.Replace(text, My.Settings.JunkFilter, ""), True)
     End Sub
 
     Private Sub mnuJunkFilter_Click(sender As Object, e As EventArgs) Handles mnuJunkFilter.Click
         RunOnEditor(sender, Sub(editor) FilterJunk(editor))
     End Sub
 
-    ''' <summary>Replaces the selection, or the document when nothing is selected, by transform's result, as one undo step.</summary>
-    Friend Sub TransformText(ByVal editor As frmEditor, ByVal description As String, ByVal transform As Func(Of String, String))
-        Dim whole As Boolean = editor.RTB1.SelectionLength = 0
+    ''' <summary>
+    ''' Replaces the selection, or the document when nothing is selected or wholeDocument is set, by
+    ''' transform's result, as one undo step.
+    ''' </summary>
+    Friend Sub TransformText(ByVal editor As frmEditor, ByVal description As String, ByVal transform As Func(Of String, String), Optional ByVal wholeDocument As Boolean = False)
+        Dim whole As Boolean = wholeDocument OrElse editor.RTB1.SelectionLength = 0
         Dim source As String = If(whole, editor.RTB1.Text, editor.RTB1.SelectedText)
         Dim result As String = transform(source)
         If result = source OrElse Not editor.BeginBulkUpdate(description, True) Then Exit Sub
