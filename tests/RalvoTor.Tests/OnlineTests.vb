@@ -19,9 +19,7 @@ Public Class OnlineTests
     End Function
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         For Each folder In Directory.GetDirectories(Store)
             Directory.Delete(folder, True)
         Next

@@ -8,9 +8,7 @@ Public Class OptionsTests
     Private ReadOnly mOptions As frmSetup
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         IO.File.Copy(Path.Combine(SchemeFolder, "Sample.xml"), Path.Combine(SchemeFolder, "TestOptions.xml"), True)
         IO.File.Copy(Path.Combine(NavigatorSettingsFolder, "Mill.xml"), Path.Combine(NavigatorSettingsFolder, "TestOptions.xml"), True)
         mApp = New frmApp()

@@ -10,9 +10,7 @@ Public Class PlugInMacroTests
     Private ReadOnly mAllowPlugIns As Boolean = mSettings.AllowPlugIns
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         ' The sample plug-in is copied next to the tests at build time, as it is next to the program.
         PlugInsFolder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PlugIns") & Path.DirectorySeparatorChar
         ScriptFolder = TempFolder() & Path.DirectorySeparatorChar

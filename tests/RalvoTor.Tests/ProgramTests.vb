@@ -7,10 +7,7 @@ Public Class ProgramTests
     Private ReadOnly mApp As frmApp
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        ' The test host is not the program's folder, so its data is copied from the tests' own.
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         mApp = New frmApp()
         mApp.Show()
         Application.DoEvents()

@@ -8,9 +8,7 @@ Public Class SearchPrintTests
     Private ReadOnly mApp As frmApp
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         mApp = New frmApp()
         mApp.Show()
         Application.DoEvents()

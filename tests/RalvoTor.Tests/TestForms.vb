@@ -6,6 +6,16 @@ Imports System.Reflection
 ''' <summary>Shows controls on a real window and reads private state, for the tests.</summary>
 Module TestForms
 
+    ''' <summary>
+    ''' Paths, licence check and data as the program's start sets them up. The test host is not the
+    ''' program's folder, so its data is copied from the tests' own.
+    ''' </summary>
+    Sub StartAsTheProgram()
+        RalvoTor.InitPaths()
+        RalvoTor.LicenseMgr.CheckLicense(RalvoTor.LicenseForm.CustomerEmail)
+        RalvoTor.clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), RalvoTor.DatPath, False)
+    End Sub
+
     Function ShowOn(ParamArray controls As Control()) As Form
         Dim frm As New Form With {.Width = 600, .Height = 400, .ShowInTaskbar = False}
         frm.Controls.AddRange(controls)

@@ -8,9 +8,7 @@ Public Class ToolsTests
     Private ReadOnly mEditor As frmEditor
 
     Public Sub New()
-        InitPaths()
-        LicenseMgr.CheckLicense(LicenseForm.CustomerEmail)
-        clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), DatPath, False)
+        StartAsTheProgram()
         mApp = New frmApp()
         mApp.Show()
         mEditor = CType(mApp.NewDocument(), frmEditor)
