@@ -130,6 +130,8 @@ Partial Friend Class frmApp
         AddHandler editor.RTB1.UndoRedoChanged, AddressOf UpdateEditState
         AddHandler editor.RTB1.SelectionChanged, Sub(s, e) UpdateEditState()
         AddHandler editor.RTB1.KeyDown, AddressOf Editor_KeyDown
+        AddHandler editor.RTB1.GotFocus, AddressOf frmApp_MdiChildActivate
+        AddHandler editor.ViewerClosed, Sub(title) If editor Is ActiveEditor Then ShowPlotChecks(editor)
         editor.ScrollSync = mnuScrollSync.Checked
         editor.ColorByMode = mnuModes.Checked
         If My.Settings.MaximizeChildWindows Then editor.WindowState = FormWindowState.Maximized
@@ -693,12 +695,21 @@ Partial Friend Class frmApp
 
 #Region "View"
 
-    ''' <summary>Navigator, bookmarks and status follow the document that becomes active.</summary>
+    Private mActivatedEditor As frmEditor
+
+    ''' <summary>
+    ''' Navigator, bookmarks and status follow the document that becomes active. Mono raises
+    ''' MdiChildActivate only through Activate and Show; a click on a document focuses its box,
+    ''' which is joined here too. Each document that becomes active runs this once.
+    ''' </summary>
     Private Sub frmApp_MdiChildActivate(sender As Object, e As EventArgs) Handles Me.MdiChildActivate
         Dim editor As frmEditor = ActiveEditor
+        If editor IsNot Nothing AndAlso editor Is mActivatedEditor Then Exit Sub
+        mActivatedEditor = editor
         If editor IsNot Nothing Then
             mnuModes.Checked = editor.ColorByMode
             mnuCodes.Checked = Not editor.ColorByMode
+            ShowPlotChecks(editor)
             tsbZoom.Text = CInt(editor.RTB1.ZoomFactor * 100) & "%"
             RaiseEvent AfterDocumentActivate(editor)
         End If
@@ -749,6 +760,12 @@ Partial Friend Class frmApp
                                    editor.ScrollSync = mnuScrollSync.Checked
                                Next
                            End Sub)
+    End Sub
+
+    ''' <summary>Plot and Quick Plot are checked while the document's viewers show.</summary>
+    Private Sub ShowPlotChecks(ByVal editor As frmEditor)
+        mnuPlot.Checked = editor.BasicViewerIsVisible
+        mnuQuickPlot.Checked = editor.QuickViewerIsVisible
     End Sub
 
     Private Sub mnuPlot_Click(sender As Object, e As EventArgs) Handles mnuPlot.Click
@@ -960,6 +977,11 @@ Partial Friend Class frmApp
         mnuOpen.PerformClick()
     End Sub
 
+    ''' <summary>A build asked for while another ran was dropped: the active document's tree is built now.</summary>
+    Private Sub CodeBar_CodeFinishedProcessing(ByVal editor As Object) Handles CodeBar.CodeFinishedProcessing
+        If editor IsNot ActiveEditor Then RefreshDocumentViews()
+    End Sub
+
     Private Sub CodeBar_RefreshClicked(ByVal settingName As String) Handles CodeBar.RefreshClicked
         Dim editor As frmEditor = ActiveEditor
         If editor IsNot Nothing Then CodeBar.ProcessTreeAsync(editor.RTB1.Text, TreeDataFile(editor), editor)
@@ -967,16 +989,29 @@ Partial Friend Class frmApp
 
     Private Sub CodeBar_MacroB_OnRefreshClick(ByVal sender As Object) Handles CodeBar.MacroB_OnRefreshClick
         Dim editor As frmEditor = ActiveEditor
-        If editor IsNot Nothing Then CodeBar.LoadMacroFile(editor.RTB1.Text, If(editor.FileName.Length > 0, editor.FileName, editor.DisplayName))
+        If editor IsNot Nothing Then CodeBar.LoadMacroFile(editor.RTB1.Text, MacroFileName(editor))
+    End Sub
+
+    ''' <summary>The name the document's program is listed under in the Macro B tree.</summary>
+    Private Shared Function MacroFileName(ByVal editor As frmEditor) As String
+        Return If(editor.FileName.Length > 0, editor.FileName, editor.DisplayName)
+    End Function
+
+    ''' <summary>Activates the document whose program the Macro B tree names and selects the range in it.</summary>
+    Private Sub SelectInMacroFile(ByVal filename As String, ByVal selStart As Integer, ByVal selLength As Integer)
+        Dim editor As frmEditor = MdiChildren.OfType(Of frmEditor)().FirstOrDefault(Function(doc) MacroFileName(doc) = filename)
+        If editor Is Nothing Then Exit Sub
+        editor.Activate()
+        SelectRange(selStart, selLength)
     End Sub
 
     Private Sub CodeBar_MacroB_OnParserNodeSelect(ByVal sender As Object, ByVal filename As String, ByVal nodeType As Integer, ByVal startPos As Integer, ByVal spanLength As Integer, ByVal nodeTextLength As Integer) Handles CodeBar.MacroB_OnParserNodeSelect
-        SelectRange(startPos, spanLength)
+        SelectInMacroFile(filename, startPos, spanLength)
     End Sub
 
     Private Sub CodeBar_MacroB_OnParseEvalError(ByVal sender As Object, ByVal filename As String, ByVal msg As String, ByVal selStart As Integer, ByVal selLength As Integer) Handles CodeBar.MacroB_OnParseEvalError
         lblStatus.Text = msg
-        SelectRange(selStart, selLength)
+        SelectInMacroFile(filename, selStart, selLength)
     End Sub
 
     Private Sub CodeBar_StatusChanged(ByVal sender As Object, ByVal e As String) Handles CodeBar.StatusChanged

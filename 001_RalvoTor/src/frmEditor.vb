@@ -561,6 +561,8 @@ Friend Class frmEditor
     End Sub
 
     Private Sub Viewer_FormClosed(sender As Object, e As FormClosedEventArgs) Handles mBasicViewer.FormClosed, mQuickViewer.FormClosed
+        ' A closed viewer shows no more, though Mono keeps it Visible until it is disposed.
+        If sender Is mBasicViewer Then mBasicViewer = Nothing Else mQuickViewer = Nothing
         RaiseEvent ViewerClosed(CType(sender, Form).Text)
     End Sub
 

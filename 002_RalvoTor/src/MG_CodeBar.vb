@@ -605,7 +605,6 @@ Partial Public Class MG_CodeBar
     Public Sub ProcessTreeAsync(ByVal gcode As String, ByVal datFile As String, ByVal editor As Object)
         Dim params() As String
         Try
-            mEditor = editor
             ' The placeholder goes in before the busy and empty checks, so a call that returns
             ' early still leaves only the placeholder showing.
             tvCodeTree.Nodes.Clear()
@@ -620,6 +619,7 @@ Partial Public Class MG_CodeBar
             ' A template must be selected. Otherwise SelectedItem is Nothing and the exception is
             ' reported through OnError.
             params(1) = tscboCodeTree.SelectedItem.ToString()
+            mEditor = editor
             mCodeTreeDataFile = datFile
             TabNavigator.Cursor = Cursors.AppStarting
             ' The combo and refresh button are enabled again in the Finally block of

@@ -73,7 +73,7 @@ Public Class PlugInMacroTests
     End Sub
 
     <Fact>
-    Public Sub MacroBRefreshLoadsTheActiveDocumentAndABlockSelectsItsLine()
+    Public Sub MacroBRefreshLoadsTheActiveDocumentAndABlockSelectsItsLineThere()
         Dim editor = CType(mApp.NewDocument(), frmEditor)
         editor.RTB1.Text = "#100=1" & vbLf & "G01 X#100"
         mApp.mnuMacroParser.PerformClick()
@@ -83,8 +83,14 @@ Public Class PlugInMacroTests
         Dim program = tree.Nodes.Cast(Of TreeNode).Single()
         Assert.Equal({"#100=1", "G01 X#100"}, program.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
 
+        ' Another document is active when the block is picked: the block's own document is selected.
+        Dim other = CType(mApp.NewDocument(), frmEditor)
+        other.RTB1.Text = "G00 X0 Y0 Z0 (another program)"
+        Application.DoEvents()
         tree.SelectedNode = program.Nodes(1)
+        Assert.Same(editor, mApp.Document)
         Assert.Equal("G01 X#100", editor.RTB1.SelectedText)
+        Assert.Equal(0, other.RTB1.SelectionLength)
     End Sub
 
 End Class

@@ -181,4 +181,42 @@ Public Class ProgramTests
         Assert.Equal("T2 M6", editor.RTB1.SelectedText)
     End Sub
 
+    <Fact>
+    Public Sub NavigatorShowsTheActiveDocumentWhenItOpenedDuringAnotherBuild()
+        Dim finished As New List(Of Object)
+        AddHandler mApp.CodeBar.CodeFinishedProcessing, Sub(e) finished.Add(e)
+        Dim folder = TempFolder()
+        IO.File.WriteAllText(Path.Combine(folder, "a.nc"), "O1000" & vbLf & "T1 M6" & vbLf & "M30")
+        IO.File.WriteAllText(Path.Combine(folder, "b.nc"), "O2000" & vbLf & "T5 M6" & vbLf & "T6 M6" & vbLf & "M30")
+        mApp.OpenFile(Path.Combine(folder, "a.nc"))
+        Dim second = mApp.OpenFile(Path.Combine(folder, "b.nc"))
+        Dim until = Date.Now.AddSeconds(20)
+        While Not finished.Contains(second) AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Assert.Same(second, mApp.Document)
+        Assert.Equal(2, mApp.CodeBar.tvCodeTree.Nodes(0).Nodes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub PlotShowsOnTheFirstClickForEachDocumentAndAfterItsWindowClosed()
+        Dim first = CType(mApp.NewDocument(), frmEditor)
+        first.RTB1.Text = "G01 X10 Y10"
+        mApp.mnuPlot.PerformClick()
+        Assert.True(first.BasicViewerIsVisible)
+        CType(PrivateField(first, "mBasicViewer"), Form).Close()
+        Application.DoEvents()
+        Assert.False(mApp.mnuPlot.Checked)
+        mApp.mnuPlot.PerformClick()
+        Assert.True(first.BasicViewerIsVisible)
+
+        Dim second = CType(mApp.NewDocument(), frmEditor)
+        second.RTB1.Text = "G01 X5 Y20"
+        Application.DoEvents()
+        mApp.mnuPlot.PerformClick()
+        Assert.True(second.BasicViewerIsVisible)
+        Assert.True(mApp.mnuPlot.Checked)
+    End Sub
+
 End Class
