@@ -336,6 +336,8 @@ Partial Friend Class frmApp
         AddToolButton(ToolStripUser, mnuCodeBar, blank)
         tsbQuickNavBack.Image = My.Resources.GoToPrevious
         tsbQuickNavForward.Image = My.Resources.GoToNextHS
+        ' Mono gives a tool strip text box no width of its own: the quick search box keeps its designed one.
+        tstbQuickFind.TextBox.MinimumSize = New Size(100, 0)
         For Each item As ToolStripItem In ToolStripMain.Items
             item.DisplayStyle = My.Settings.TextOnButtons1
             item.TextImageRelation = My.Settings.TextImageRelation1
@@ -363,13 +365,20 @@ Partial Friend Class frmApp
 
     ''' <summary>
     ''' Sizes the bars to their buttons, which Mono's tool strip panels do not do once they are laid
-    ''' out, and starts the quick search bar where the main bar ends.
+    ''' out, each in its panel's orientation, which Mono does not give a strip added before the
+    ''' panel turned vertical; the quick search bar starts where the main bar ends, its window moved
+    ''' there anew, as Mono may leave it where an earlier layout put it.
     ''' </summary>
     Private Sub FitToolStrips()
         For Each strip As ToolStrip In {ToolStripMain, ToolStripUser, ToolStripQuickFind}
+            Dim panel As ToolStripPanel = TryCast(strip.Parent, ToolStripPanel)
+            If panel IsNot Nothing Then strip.LayoutStyle = If(panel.Orientation = Orientation.Vertical, ToolStripLayoutStyle.VerticalStackWithOverflow, ToolStripLayoutStyle.HorizontalStackWithOverflow)
             strip.Size = strip.PreferredSize
         Next
-        If ToolStripQuickFind.Parent Is ToolStripMain.Parent Then ToolStripQuickFind.Left = ToolStripMain.Right
+        If ToolStripQuickFind.Parent Is ToolStripMain.Parent Then
+            ToolStripQuickFind.Left = 0
+            ToolStripQuickFind.Left = ToolStripMain.Right
+        End If
     End Sub
 
     Private Sub mnuCustomize_Click(sender As Object, e As EventArgs) Handles mnuCustomize.Click

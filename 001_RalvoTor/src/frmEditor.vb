@@ -107,7 +107,7 @@ Friend Class frmEditor
 
     ''' <summary>Loads the file; a reload is one undo step back to the text before it.</summary>
     Public Sub LoadFile(ByVal sFileName As String, Optional ByVal reload As Boolean = False) Implements IDiscrimDoc.LoadFile
-        Dim text As String = File.ReadAllText(sFileName).Replace(vbCrLf, vbLf)
+        Dim text As String = File.ReadAllText(sFileName)
         If reload Then
             RTB1.DoDocumentOperation(My.Resources.undo_Reload)
         End If

@@ -152,6 +152,9 @@ Friend Class frmPrint
                 ' preview are picked up.
                 Call SetPrintDocSettings(mPdoc)
                 .WatermarkText = txtWatermark.Text
+                ' Mono's preview leaves its own controller on the document: each print and preview
+                ' starts from a standard one again.
+                .PrintController = New StandardPrintController
 
                 ' A preview never shows the printer dialog, whatever showPrintDialog says.
                 If preview Then

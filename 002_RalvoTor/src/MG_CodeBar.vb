@@ -315,6 +315,7 @@ Partial Public Class MG_CodeBar
         nnd = New TreeNode(nndName, 1, 1)
         currentSnippetFile = sDir & nndName & ".rtf"
         rtbSnippet.SaveFile(currentSnippetFile)
+        DropLastParagraphMark(currentSnippetFile)
         nds.Add(nnd)
         Return nnd
     End Function
@@ -400,10 +401,21 @@ Partial Public Class MG_CodeBar
             If currentSnippetFile Is Nothing Then Return
             If currentSnippetFile.Length > 0 Then
                 rtbSnippet.SaveFile(currentSnippetFile, RichTextBoxStreamType.RichText)
+                DropLastParagraphMark(currentSnippetFile)
             End If
         Catch ex As Exception
             RaiseEvent OnError(ex)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Mono's RichTextBox writes a \par after the last paragraph too, which its reader loads as one
+    ''' more line break: that last \par is taken out again, so a snippet keeps its lines.
+    ''' </summary>
+    Private Shared Sub DropLastParagraphMark(ByVal rtfFile As String)
+        Dim rtf As String = File.ReadAllText(rtfFile)
+        Dim last As Integer = rtf.LastIndexOf("\par")
+        If last >= 0 Then File.WriteAllText(rtfFile, rtf.Remove(last, 4))
     End Sub
 
     Private Function NodeTextExists(ByVal sNodeText As String, ByVal nds As TreeNodeCollection) As Boolean
@@ -432,8 +444,9 @@ Partial Public Class MG_CodeBar
             If e.Node.ImageIndex = 1 Then
                 currentSnippetFile = Path.Combine(snippetsRootFolder & e.Node.Parent.Text, e.Node.Text & ".rtf")
                 rtbSnippet.LoadFile(currentSnippetFile, RichTextBoxStreamType.RichText)
-                ' Clear and LoadFile both raise TextChanged, so the dirty flag is reset only after
-                ' loading.
+                ' Clear raises TextChanged, so the dirty flag is reset only after loading. Mono's
+                ' LoadFile raises none, so Insert is enabled here.
+                tsbInsertSnippet.Enabled = rtbSnippet.Text.Length > 0
                 dirtySnippet = False
             End If
             RaiseEvent SnippetClicked()

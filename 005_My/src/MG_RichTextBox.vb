@@ -138,6 +138,26 @@ Public Class MG_RichTextBox
 
 #Region "Drawing lock, scroll and caret"
 
+    ''' <summary>The text; CR LF line breaks put in become LF, as the box keeps them.</summary>
+    Public Overrides Property Text As String
+        Get
+            Return MyBase.Text
+        End Get
+        Set(ByVal value As String)
+            MyBase.Text = value?.Replace(vbCrLf, vbLf)
+        End Set
+    End Property
+
+    ''' <summary>The selected text; CR LF line breaks put in become LF, as the box keeps them.</summary>
+    Public Overrides Property SelectedText As String
+        Get
+            Return MyBase.SelectedText
+        End Get
+        Set(ByVal value As String)
+            MyBase.SelectedText = value?.Replace(vbCrLf, vbLf)
+        End Set
+    End Property
+
     ''' <summary>The number of characters selected; Mono's own count takes each line break as two.</summary>
     Public Overrides Property SelectionLength As Integer
         Get
@@ -158,6 +178,16 @@ Public Class MG_RichTextBox
         MyBase.Select(start, length)
         UnLock()
     End Sub
+
+    ''' <summary>Selects the whole text; Mono's own selects nothing while the caret is at the end.</summary>
+    Public Shadows Sub SelectAll()
+        [Select](0, TextLength)
+    End Sub
+
+    ''' <summary>The first character of the line that holds the selection's start, as Windows answers it; Mono takes the caret at its end.</summary>
+    Public Shadows Function GetFirstCharIndexOfCurrentLine() As Integer
+        Return GetFirstCharIndexFromLine(GetLineFromCharIndex(SelectionStart))
+    End Function
 
     ''' <summary>Freezes the box: no painting and no SelectionChanged until UnLock.</summary>
     Public Sub Lock()
@@ -198,16 +228,25 @@ Public Class MG_RichTextBox
     Public Sub RestoreScrollAndCursor()
         RestoreScroll()
         Dim start As Integer = Math.Min(mSavedSelStart, TextLength)
-        [Select](start, Math.Min(mSavedSelLength, TextLength - start))
+        SelectInView(start, Math.Min(mSavedSelLength, TextLength - start))
     End Sub
 
-    ''' <summary>Scrolls so that the line (0-based) stands in the middle of the box; the selection stays.</summary>
+    ''' <summary>Scrolls so that the line (0-based) stands in the middle of the box; the selection stays when in view.</summary>
     Public Sub ScrollLineToCenter(ByVal line As Integer)
         Dim selStart As Integer = SelectionStart
         Dim selLength As Integer = SelectionLength
         Dim visibleLines As Integer = Math.Max(ClientSize.Height \ Math.Max(Font.Height, 1), 1)
         ScrollToTopLine(Math.Max(line - visibleLines \ 2, 0))
-        [Select](selStart, selLength)
+        SelectInView(selStart, selLength)
+    End Sub
+
+    ''' <summary>
+    ''' Selects the range when its start is in view. Mono scrolls back to a caret put outside the
+    ''' view, so otherwise the caret stays on the top line where scrolling left it.
+    ''' </summary>
+    Private Sub SelectInView(ByVal start As Integer, ByVal length As Integer)
+        Dim line As Integer = GetLineFromCharIndex(start)
+        If line >= FirstVisibleLine AndAlso line <= LastVisibleLine Then [Select](start, length)
     End Sub
 
     ''' <summary>Draws a box in TextRangeBoxColor around a line (1-based); 0 removes it.</summary>

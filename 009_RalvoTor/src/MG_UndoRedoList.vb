@@ -205,6 +205,8 @@ Public Class MG_UndoRedoList
             ' capped at 300.
             .Height = Math.Min(totalHeight + textSize.Height, 300)
         End With
+        ' The host takes the list's size; Mono's host does not follow its control.
+        DropDownItems(0).Size = mListBox.Size
     End Sub
 
 #End Region

@@ -79,11 +79,23 @@ Public Class CodeBarTests
             Assert.True(Directory.Exists(Path.Combine(root, "Folder_1")))
             Dim folderNode = bar.tvSnippets.Nodes(0)
             bar.tvSnippets.SelectedNode = folderNode
-            bar.rtbSnippet.Text = "G28 G91 Z0"
+            bar.rtbSnippet.Text = "G28 G91 Z0" & vbLf & "M30" & vbLf
             bar.tsbNewSnippet.PerformClick()
             Dim snippetFile = Path.Combine(root, "Folder_1", "Snippet_1.rtf")
             Assert.True(File.Exists(snippetFile))
             Assert.Contains("G28 G91 Z0", File.ReadAllText(snippetFile))
+
+            ' Clicked again, the snippet holds exactly its lines, Insert hands them on, and a save
+            ' leaves the file as it was.
+            Dim saved = File.ReadAllText(snippetFile)
+            Dim inserted As String = Nothing
+            AddHandler bar.SnippetDoubleClicked, Sub(txt, rtf) inserted = txt
+            RaiseProtected(bar.tvSnippets, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(folderNode.Nodes(0), MouseButtons.Left, 1, 0, 0))
+            Assert.True(bar.tsbInsertSnippet.Enabled)
+            bar.tsbInsertSnippet.PerformClick()
+            Assert.Equal("G28 G91 Z0" & vbLf & "M30" & vbLf, inserted)
+            RaiseProtected(bar, "SaveCurrentSnippet")
+            Assert.Equal(saved, File.ReadAllText(snippetFile))
 
             RaiseProtected(bar.tvSnippets, "OnAfterLabelEdit", New NodeLabelEditEventArgs(folderNode.Nodes(0), "Home"))
             Assert.False(File.Exists(snippetFile))

@@ -22,6 +22,7 @@ Public Class UndoRedoListTests
             Application.DoEvents()
             Dim list = CType(PrivateField(button, "mListBox"), ListBox)
             Assert.Equal({"Cut", "Paste", "Typing"}, list.Items.Cast(Of String)())
+            Assert.Equal(list.Size, button.DropDownItems(0).Size)
             Dim rowTwo = list.GetItemRectangle(1)
             RaiseProtected(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rowTwo.X + 2, rowTwo.Y + 2, 0))
             Assert.Equal(1, reported)

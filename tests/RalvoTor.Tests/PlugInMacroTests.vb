@@ -49,7 +49,8 @@ Public Class PlugInMacroTests
             CType(PrivateField(plugInForm, "btnGenerate"), Button).PerformClick()
             Application.DoEvents()
             Assert.StartsWith("G0 X-5.0 Y3", editor.RTB1.Text)
-            Assert.EndsWith("G0 Z2.0" & vbLf & "M30", editor.RTB1.Text.Replace(vbCr, ""))
+            Assert.EndsWith("G0 Z2.0" & vbLf & "M30", editor.RTB1.Text)
+            Assert.DoesNotContain(vbCr, editor.RTB1.Text)
             Assert.True(editor.Dirty)
             Assert.Equal({"Replace", "PlugIn operation"}, editor.RTB1.UndoActions)
         Finally

@@ -53,6 +53,25 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub ToolbarsKeepTheirDesignedLayoutAndQuickFindWalksTheMatches()
+        Assert.Equal(ToolStripLayoutStyle.VerticalStackWithOverflow, mApp.ToolStripUser.LayoutStyle)
+        Assert.True(mApp.ToolStripUser.Height > mApp.ToolStripUser.Width)
+        Assert.Equal(100, mApp.tstbQuickFind.Width)
+        Assert.True(mApp.ToolStripQuickFind.Width > mApp.tstbQuickFind.Width)
+        Assert.True(mApp.ToolStripQuickFind.Left >= mApp.ToolStripMain.Right)
+
+        Dim editor = CType(mApp.OpenFile(NewProgramFile("G1 X1" & vbLf & "G0 Z5" & vbLf & "G1 X2")), frmEditor)
+        mApp.tstbQuickFind.Text = "G1"
+        TypeKeys(mApp.tstbQuickFind.Control, vbCr & vbCr)
+        Assert.Equal(12, editor.RTB1.SelectionStart)
+        Assert.Equal("G1", editor.RTB1.SelectedText)
+        mApp.tsbQuickNavBack.PerformClick()
+        Assert.Equal(0, editor.RTB1.SelectionStart)
+        mApp.tsbQuickNavForward.PerformClick()
+        Assert.Equal(12, editor.RTB1.SelectionStart)
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheFileAndKeepsABackupOfTheOldOne()
         Dim file = NewProgramFile("G00 X0")
         Dim editor = CType(mApp.OpenFile(file), frmEditor)

@@ -114,6 +114,32 @@ Public Class RichTextBoxTests
     End Sub
 
     <Fact>
+    Public Sub ScrollingAwayFromTheCaretStaysWhereItWasScrolledTo()
+        Dim box As New MG_RichTextBox With {.Width = 300, .Height = 120}
+        Dim frm = ShowOn(box)
+        Try
+            box.Text = String.Join(vbLf, Enumerable.Range(1, 300).Select(Function(i) "N" & i))
+            box.Select(0, 0)
+            box.ScrollLineToCenter(150)
+            Application.DoEvents()
+            Assert.InRange(150, box.FirstVisibleLine, box.LastVisibleLine)
+
+            ' Wheeled down past the caret, a save and restore around colouring keeps the view.
+            Dim before = box.FirstVisibleLine
+            For i = 1 To 100
+                RaiseProtected(box, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 5, 5, -120))
+            Next
+            Dim top = box.FirstVisibleLine
+            Assert.True(top > before + 5)
+            box.SaveScrollAndCursor(True)
+            box.RestoreScrollAndCursor()
+            Assert.Equal(top, box.FirstVisibleLine)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ScrollingRaisesOnVisibleTextChangedOnlyWhenEnabled()
         Dim box As New MG_RichTextBox With {.Width = 300, .Height = 120}
         Dim frm = ShowOn(box)

@@ -16,7 +16,8 @@ Public Class ScriptContainerTests
         File.WriteAllText(folder & "Main.vbs",
             "Sub Upper()" & vbLf & "  Application.SelText = UCase(Application.SelText)" & vbLf & "End Sub" & vbLf &
             "Function Twice(s)" & vbLf & "  Twice = s & s" & vbLf & "End Function" & vbLf &
-            "Sub OpenIt(name)" & vbLf & "  Application.OpenFile(name)" & vbLf & "End Sub")
+            "Sub OpenIt(name)" & vbLf & "  Application.OpenFile(name)" & vbLf & "End Sub" & vbLf &
+            "Sub Number()" & vbLf & "  Application.LineText = ""N10 "" & Application.LineText" & vbLf & "End Sub")
         Dim app As New FakeApp()
         Dim host As New MG_ScriptContainer(app) With {.SourceFolder = folder}
         Dim box As New MG_RichTextBox With {.Text = "g01 x10 y20"}
@@ -28,13 +29,18 @@ Public Class ScriptContainerTests
             host.LoadMainScript()
             Assert.True(loaded)
             Assert.True(host.IsInstalled)
-            Assert.Equal({"Upper", "Twice", "OpenIt"}, host.ProccNames)
+            Assert.Equal({"Upper", "Twice", "OpenIt", "Number"}, host.ProccNames)
 
             box.Select(4, 3)
             host.Run("Upper", "")
             Assert.Equal("g01 X10 y20", box.Text)
             host.Run("OpenIt", "a.nc")
             Assert.Equal("a.nc", app.Opened)
+
+            box.Text = "O1500" & vbLf & "g0 x1 y1"
+            box.Select(0, 0)
+            host.Run("Number", "")
+            Assert.Equal("N10 O1500" & vbLf & "g0 x1 y1", box.Text)
         Finally
             frm.Close()
         End Try

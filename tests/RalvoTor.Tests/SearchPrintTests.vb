@@ -123,6 +123,18 @@ Public Class SearchPrintTests
             Assert.StartsWith("TRIAL EXPIRED ", doc.HeaderText)
             Assert.EndsWith("search.nc", doc.HeaderText)
             Assert.DoesNotContain("[FileName]", doc.HeaderText)
+
+            ' The preview is closed once it has printed into itself; printing then goes to the printer.
+            Dim controllers As New List(Of Type)
+            AddHandler doc.BeginPrint, Sub(s, e) controllers.Add(doc.PrintController.GetType())
+            Dim closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub() If controllers.Count > 0 Then Application.OpenForms.OfType(Of PrintPreviewDialog)().FirstOrDefault()?.Close()
+            closer.Start()
+            dlg.Print(True, False)
+            closer.Stop()
+            dlg.Print(False, False)
+            Assert.Equal(2, controllers.Count)
+            Assert.Equal(GetType(StandardPrintController), controllers(1))
         Finally
             dlg.Dispose()
         End Try

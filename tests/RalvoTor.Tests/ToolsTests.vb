@@ -21,6 +21,14 @@ Public Class ToolsTests
         mApp.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub UpperCaseWithTheCaretAtTheEndTakesTheWholeDocument()
+        mEditor.RTB1.Text = "g1 x1" & vbLf & "g0 z5" & vbLf
+        mEditor.RTB1.Select(mEditor.RTB1.TextLength, 0)
+        mApp.mnuUpperCase.PerformClick()
+        Assert.Equal("G1 X1" & vbLf & "G0 Z5" & vbLf, mEditor.RTB1.Text)
+    End Sub
+
     ''' <summary>Runs action; when the dialog of type T opens, fill sets it up and presses its OK button.</summary>
     Private Shared Sub WithDialog(Of T As Form)(fill As Action(Of T), action As Action)
         Dim poll As New Timer With {.Interval = 50}
