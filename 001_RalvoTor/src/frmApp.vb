@@ -153,7 +153,13 @@ Partial Friend Class frmApp
                 End If
             Next
             Dim editor As frmEditor = CType(NewDocument(), frmEditor)
-            editor.LoadFile(full)
+            Try
+                editor.LoadFile(full)
+            Catch
+                ' A file that cannot be read leaves no document behind.
+                editor.Close()
+                Throw
+            End Try
             If My.Settings.FilterJunkOnOpen Then FilterJunk(editor)
             AddToRecentFiles(full)
             Dim history As Specialized.StringCollection = My.Settings.FileHistory
@@ -1191,7 +1197,7 @@ Partial Friend Class frmApp
                                     Dim current As String = editor.FileName
                                     If current.Length = 0 OrElse editor.Dirty Then
                                         current = IO.Path.Combine(IO.Path.GetTempPath(), editor.DisplayName)
-                                        IO.File.WriteAllText(current, editor.RTB1.Text)
+                                        IO.File.WriteAllText(current, editor.RTB1.Text.Replace(vbLf, vbCrLf))
                                     End If
                                     Process.Start(My.Settings.DiffProgram, """" & current & """ """ & dlg.FileName & """")
                                 End Using
@@ -1284,19 +1290,35 @@ Partial Friend Class frmApp
 
 #Region "Updates"
 
-    ''' <summary>Compares the version the server offers with this program's.</summary>
+    ''' <summary>The version the server offers when it is newer than this program's, else Nothing.</summary>
+    Private Shared Function NewerVersion() As Version
+        Dim offered As Version = Nothing
+        Dim answer As String = My.WebServices.MG_Status.GetVersion(My.Resources.datGUID, My.Application.Info.ProductName)
+        If Version.TryParse(answer, offered) AndAlso offered > My.Application.Info.Version Then Return offered
+        Return Nothing
+    End Function
+
     Private Sub mnuProgramUpdates_Click(sender As Object, e As EventArgs) Handles mnuProgramUpdates.Click
         RunCommand(sender, Sub()
                                lblStatus.Text = My.Resources.msgCheckingForUpdates
-                               Dim offered As Version = Nothing
-                               Dim answer As String = My.WebServices.MG_Status.GetVersion(My.Resources.datGUID, My.Application.Info.ProductName)
-                               If Version.TryParse(answer, offered) AndAlso offered > My.Application.Info.Version Then
-                                   lblStatus.Text = String.Format(My.Resources.msgNewVersionAvailable, offered)
-                               Else
-                                   lblStatus.Text = My.Resources.msgNoUpdatesAvailable
-                               End If
+                               Dim offered As Version = NewerVersion()
+                               lblStatus.Text = If(offered Is Nothing, My.Resources.msgNoUpdatesAvailable, String.Format(My.Resources.msgNewVersionAvailable, offered))
                                MessageBox.Show(lblStatus.Text, My.Application.Info.Title)
                            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The check at start, when Options has it in force (the setting, off for an OEM; always above
+    ''' licence level 1): only a newer version is told of, and a failed check is logged.
+    ''' </summary>
+    Friend Sub CheckForUpdatesAtStart()
+        If Not ((OEM_Name Is Nothing AndAlso My.Settings.AutoCheckForUpdates) OrElse LicLevel > 1) Then Exit Sub
+        Try
+            Dim offered As Version = NewerVersion()
+            If offered IsNot Nothing Then MessageBox.Show(String.Format(My.Resources.msgNewVersionAvailable, offered), My.Application.Info.Title)
+        Catch ex As Exception
+            mLog.LogError(ex)
+        End Try
     End Sub
 
 #End Region

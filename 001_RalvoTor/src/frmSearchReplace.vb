@@ -440,7 +440,7 @@ Partial Class frmSearchReplace
             If findOnly Then
                 Status.Text = CStr(mScheme.HighlightMatches.Count)
             Else
-                Status.Text = mScheme.HighlightMatches.Count & " " & My.Resources.msgFindReplacementsMade
+                Status.Text = String.Format(My.Resources.msgFindReplacementsMade, mScheme.HighlightMatches.Count)
             End If
 
             FindStatus.Refresh()

@@ -262,7 +262,7 @@ Partial Friend Class frmSetup
                     Me.mRecord(2) = Me.txtParameters.Text.Trim
                     sItem = String.Join("|", Me.mRecord)
                     If Not System.IO.File.Exists(Me.txtExePath.Text) Then
-                        Me.Status.Text = My.Resources.msgFileNotFound
+                        Me.Status.Text = String.Format(My.Resources.msgFileNotFound, Me.txtExePath.Text)
                         Beep()
                         Me.txtExePath.Focus()
                         Exit Sub
@@ -279,7 +279,7 @@ Partial Friend Class frmSetup
                     Me.mRecord(2) = Me.txtParameters.Text.Trim
                     sItem = String.Join("|", Me.mRecord)
                     If Not System.IO.File.Exists(Me.txtExePath.Text) Then
-                        Me.Status.Text = My.Resources.msgFileNotFound
+                        Me.Status.Text = String.Format(My.Resources.msgFileNotFound, Me.txtExePath.Text)
                         Beep()
                         Me.txtExePath.Focus()
                         Exit Sub
@@ -409,7 +409,7 @@ Partial Friend Class frmSetup
                     If Me.bCodeTreeNameChangedAfterLoad Then
                         ' check that the file does not exist and rename
                         If File.Exists(NavigatorSettingsFolder & sCodeTreeFile) Then
-                            MsgBox(My.Resources.msgFileAlreadyExists, MsgBoxStyle.Exclamation)
+                            MsgBox(String.Format(My.Resources.msgFileAlreadyExists, sCodeTreeFile), MsgBoxStyle.Exclamation)
                             Exit Sub
                         End If
                         My.Computer.FileSystem.RenameFile(Me.mCurrentNavigatorBarFile, sCodeTreeFile)

@@ -87,7 +87,7 @@ Friend Class frmShareFiles
                 For Each folder In dirs
                     ' Keeps only the last path segment as the folder caption, e.g.
                     ' "C:\Snips\Loops" gives "Loops".
-                    folderName = folder.Substring(folder.LastIndexOf("\") + 1)
+                    folderName = folder.Substring(folder.LastIndexOfAny({"\"c, "/"c}) + 1)
                     dirNode = New TreeNode(folderName, folderImageIndex, folderImageIndex)
                     .Nodes.Add(dirNode)
 

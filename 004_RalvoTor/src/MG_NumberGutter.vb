@@ -329,6 +329,7 @@ Public Class MG_NumberGutter
                 mLineRectangle.Y = firstLineStart + (-lineheight * (idx))
                 gLine.rect = mLineRectangle
                 gLine.ln = mLinesToDraw.Count + 1
+                gLine.bookmark = mBookmarks.Contains(gLine.ln)
                 mLinesToDraw.Add(gLine)
             Next
             firstLineStart = secondLineStart
@@ -370,6 +371,7 @@ Public Class MG_NumberGutter
                 mLineRectangle.Y += lineheight
                 gLine.rect = mLineRectangle
                 gLine.ln = idx + 1
+                gLine.bookmark = mBookmarks.Contains(idx + 1)
                 mLinesToDraw.Add(gLine)
             Next
 

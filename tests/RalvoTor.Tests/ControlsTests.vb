@@ -27,6 +27,7 @@ Public Class UndoRedoListTests
             RaiseProtected(list, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rowTwo.X + 2, rowTwo.Y + 2, 0))
             Assert.Equal(1, reported)
             Assert.Equal(2, list.SelectedItems.Count)
+            button.HideDropDown()
 
             button.RemoveLast()
             Assert.Equal("Paste", button.ToolTipText)
@@ -49,7 +50,7 @@ Public Class NumberGutterTests
         Dim gutter As New MG_NumberGutter With {.Height = 200, .BookmarkColor = Color.Red}
         Dim frm = ShowOn(gutter, box)
         Try
-            gutter.Bookmarks.Add(3)
+            gutter.Bookmarks.AddRange({1, 3, 10})
             gutter.LineCount = box.Lines.Length
             gutter.BuildGutterList(box, 0, 10)
             Dim lines = CType(PrivateField(gutter, "mLinesToDraw"), IList)
@@ -62,7 +63,7 @@ Public Class NumberGutterTests
             Next
             Assert.Equal(CLng(1), numbers(0))
             Assert.Equal(Enumerable.Range(1, 40).Select(Function(i) CLng(i)), numbers)
-            Assert.Equal({CLng(3)}, marked)
+            Assert.Equal({CLng(1), CLng(3), CLng(10)}, marked)
             Assert.True(gutter.Width > 0)
 
             box.Text = "G01 X1"

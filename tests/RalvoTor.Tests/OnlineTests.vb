@@ -113,6 +113,22 @@ Public Class OnlineTests
             app.Show()
             Assert.Equal(1, CloseMessageBoxes(Sub() app.mnuProgramUpdates.PerformClick()))
             Assert.Equal("A new version (9.0.0.0) is available.", app.lblStatus.Text)
+
+            ' At start (in force at the expired level) a newer version is told of; a failed check is only logged.
+            Assert.Equal(1, CloseMessageBoxes(Sub() app.CheckForUpdatesAtStart()))
+            Dim stopped As New StatusServer(TempFolder(), 0, "9.0.0.0")
+            stopped.Dispose()
+            ' The program's service proxy; MG_CodeBar has a My.MyProject of the same name.
+            Dim service As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MyProject").GetProperty("WebServices", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing).MG_Status
+            Dim url As String = service.Url
+            service.Url = stopped.Url
+            Try
+                Dim logged = MG_ExceptionLogger.clsLogger.Instance().Exceptions.Count
+                Assert.Equal(0, CloseMessageBoxes(Sub() app.CheckForUpdatesAtStart()))
+                Assert.Equal(logged + 1, MG_ExceptionLogger.clsLogger.Instance().Exceptions.Count)
+            Finally
+                service.Url = url
+            End Try
         Finally
             app.Close()
             app.Dispose()

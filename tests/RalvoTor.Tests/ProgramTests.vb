@@ -72,6 +72,17 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub OpeningAMissingFileLeavesNoDocumentAndLogsTheError()
+        Dim log = MG_ExceptionLogger.clsLogger.Instance()
+        Dim logged = log.Exceptions.Count
+        Assert.Null(mApp.OpenFile(Path.Combine(TempFolder(), "gone.nc")))
+        Application.DoEvents()
+        Assert.Empty(mApp.Documents)
+        Assert.Equal(logged + 1, log.Exceptions.Count)
+        Assert.IsType(Of FileNotFoundException)(log.Exceptions.Last())
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheFileAndKeepsABackupOfTheOldOne()
         Dim file = NewProgramFile("G00 X0")
         Dim editor = CType(mApp.OpenFile(file), frmEditor)
@@ -132,6 +143,8 @@ Public Class ProgramTests
         Assert.Equal("G01 X1", editor.RTB1.Text)
         mApp.mnuUndo.PerformClick()
         Assert.Equal("G01", editor.RTB1.Text)
+        ' An open drop-down stays on Mono's application-click list after its window is gone.
+        undoButton.HideDropDown()
     End Sub
 
     <Fact>

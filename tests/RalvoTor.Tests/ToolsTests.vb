@@ -29,6 +29,38 @@ Public Class ToolsTests
         Assert.Equal("G1 X1" & vbLf & "G0 Z5" & vbLf, mEditor.RTB1.Text)
     End Sub
 
+    <Fact>
+    Public Sub CompareHandsAnUnsavedDocumentOverWithTheLineBreaksSaveWrites()
+        Dim settings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim diffProgram As String = settings.DiffProgram
+        ' cp copies the document's copy over the chosen file, which then holds what a diff program gets.
+        Dim chosen = Path.Combine(TempFolder(), "saved.nc")
+        File.WriteAllText(chosen, "")
+        settings.DiffProgram = "/bin/cp"
+        ' Mono's open-file dialog: its file name box and its Open button.
+        Dim poll As New Timer With {.Interval = 50}
+        AddHandler poll.Tick, Sub()
+                                  Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                  If dlg Is Nothing Then Exit Sub
+                                  poll.Stop()
+                                  dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                                  dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                              End Sub
+        Try
+            mEditor.RTB1.Text = "G1 X1" & vbLf & "M30"
+            poll.Start()
+            mApp.mnuCompare.PerformClick()
+            Dim until = Date.Now.AddSeconds(10)
+            While File.ReadAllText(chosen).Length = 0 AndAlso Date.Now < until
+                Threading.Thread.Sleep(50)
+            End While
+            Assert.Equal("G1 X1" & vbCrLf & "M30", File.ReadAllText(chosen))
+        Finally
+            poll.Stop()
+            settings.DiffProgram = diffProgram
+        End Try
+    End Sub
+
     ''' <summary>Runs action; when the dialog of type T opens, fill sets it up and presses its OK button.</summary>
     Private Shared Sub WithDialog(Of T As Form)(fill As Action(Of T), action As Action)
         Dim poll As New Timer With {.Interval = 50}

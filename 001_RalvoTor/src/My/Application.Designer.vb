@@ -25,6 +25,8 @@ Namespace My
                 Using eula As New Global.RalvoTor.frmEULA
                     eula.ShowDialog()
                 End Using
+                ' Closed without agreeing, the program ends as "I Do NOT Agree" ends it.
+                If Not My.Settings.HaveReadEULA Then Return False
             End If
             Return MyBase.OnInitialize(commandLineArgs)
         End Function
@@ -32,6 +34,7 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.RalvoTor.My.Forms.frmApp
+            AddHandler Me.MainForm.Shown, Sub() Global.RalvoTor.My.Forms.frmApp.CheckForUpdatesAtStart()
         End Sub
     End Class
 
