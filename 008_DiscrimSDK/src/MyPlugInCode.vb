@@ -97,9 +97,9 @@ Friend Module MyPlugInCode
     'Start with cutting channel for the edge
     If Tdia - Yhight > 0 Then
       xLeft = xo - (Tdia * 0.75)
-      Output.Append("G0 X" & xLeft & " Y" & "0." & vbNewLine)
+      Output.Append("G0 X" & Fmt(xLeft) & " Y" & "0." & vbNewLine)
       Output.Append("G1 Z" & "0.0" & " F100.0" & vbNewLine)
-      Output.Append("X" & xi & " F35.0" & vbNewLine)
+      Output.Append("X" & Fmt(xi) & " F35.0" & vbNewLine)
       Output.Append("G0 Z2.0" & vbNewLine)
       Finished = 1
     End If
@@ -111,11 +111,11 @@ Friend Module MyPlugInCode
     'Check if we need to do the side of channel
     If Tdia = Yhight Then
       xLeft = xo - (Tdia * 0.75)
-      Output.Append("G0 X" & xLeft & " Y" & yi & vbNewLine)
+      Output.Append("G0 X" & Fmt(xLeft) & " Y" & Fmt(yi) & vbNewLine)
       Output.Append("G1 Z" & "0.0" & " F100.0" & vbNewLine)
-      Output.Append("X" & xi & " F35.0" & vbNewLine)
-      Output.Append("Y" & yo & vbNewLine)
-      Output.Append("X" & xLeft & vbNewLine)
+      Output.Append("X" & Fmt(xi) & " F35.0" & vbNewLine)
+      Output.Append("Y" & Fmt(yo) & vbNewLine)
+      Output.Append("X" & Fmt(xLeft) & vbNewLine)
       Output.Append("G0 Z2.0" & vbNewLine)
       Finished = 1
     End If
@@ -129,7 +129,7 @@ Friend Module MyPlugInCode
     xLeft = xo
     yTop = yi
     yBottom = yo
-    Output.Append("G0 X" & Fmt(xLeft - Tdia) & " Y" & yi & vbNewLine)
+    Output.Append("G0 X" & Fmt(xLeft - Tdia) & " Y" & Fmt(yi) & vbNewLine)
     Output.Append("G1 Z" & "0.0" & " F35.0" & vbNewLine)
 
     If DistCounter = 0.0 Then

@@ -53,6 +53,23 @@ Public Class PlugInMacroTests
             Assert.DoesNotContain(vbCr, editor.RTB1.Text)
             Assert.True(editor.Dirty)
             Assert.Equal({"Replace", "PlugIn operation"}, editor.RTB1.UndoActions)
+
+            ' Channel, channel with sides and face cycle write "." decimals on a comma locale too.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                CType(PrivateField(plugInForm, "txtWidth"), TextBox).Text = "7"
+                CType(PrivateField(plugInForm, "txtHeight"), TextBox).Text = "7"
+                For Each tool In {"8", "7", "2"}
+                    CType(PrivateField(plugInForm, "txtTool"), TextBox).Text = tool
+                    editor.RTB1.Text = ""
+                    CType(PrivateField(plugInForm, "btnGenerate"), Button).PerformClick()
+                    Assert.Contains("3.5", editor.RTB1.Text)
+                    Assert.DoesNotContain(",", editor.RTB1.Text)
+                Next
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
         Finally
             plugInForm.Close()
         End Try
