@@ -29,6 +29,10 @@ Public Class MG_NumberGutter
     Private mLineRectangle As RectangleF
     Private mGutterSurface As Graphics
     ''' <summary>
+    ''' The control's own surface, that the buffer renders to.
+    ''' </summary>
+    Private mTargetSurface As Graphics
+    ''' <summary>
     ''' Used to create a graphics buffer for draw performance.
     ''' </summary>
     Private mContext As BufferedGraphicsContext
@@ -189,6 +193,7 @@ Public Class MG_NumberGutter
             mGutterPen.DashStyle = DashStyle.Dot
 
             ' The brush is recreated here, so a new BookmarkColor shows only after the next Init.
+            If mBookmarkBrush IsNot Nothing Then mBookmarkBrush.Dispose()
             mBookmarkBrush = New SolidBrush(BookmarkColor)
 
 
@@ -210,13 +215,14 @@ Public Class MG_NumberGutter
     ''' Recreates the render context based on changes in the layout of this control.
     ''' </summary>
     Private Sub SetRenderContext()
-        ' The buffer size is fixed at allocation, so the old buffer and its surface are released
+        ' The buffer size is fixed at allocation, so the old buffer and its surfaces are released
         ' before a new one is sized to the control.
         If mGfxBuff IsNot Nothing Then
             mGutterSurface.Dispose()
             mGutterSurface = Nothing
             mGfxBuff.Dispose()
             mGfxBuff = Nothing
+            mTargetSurface.Dispose()
         End If
         Using g As Graphics = Graphics.FromHwnd(Me.Handle)
             mLineNumbersSize = g.MeasureString(Text, Font) : mLineNumbersSize.Width += 2
@@ -228,12 +234,15 @@ Public Class MG_NumberGutter
         ' Width follows the measured sample. If "0000" measures 30 px, the 2 px added above gives
         ' 32 and the control becomes 36 px wide.
         Width = CInt(mLineNumbersSize.Width + 4)
+        ' A new width raises Resize, whose Init has already allocated the buffer at this size.
+        If mGfxBuff IsNot Nothing Then Exit Sub
         mLineRectangle.Width = CInt(Width)
         With mContext
             ' The context serves the allocation from its own buffer only while the request fits
             ' MaximumBuffer, so it is kept one pixel larger than the control.
             .MaximumBuffer = New Size(Width + 1, Height + 1)
-            mGfxBuff = .Allocate(CreateGraphics(), New Rectangle(0, 0, Width, Height))
+            mTargetSurface = CreateGraphics()
+            mGfxBuff = .Allocate(mTargetSurface, New Rectangle(0, 0, Width, Height))
             mGutterSurface = mGfxBuff.Graphics
         End With
     End Sub
