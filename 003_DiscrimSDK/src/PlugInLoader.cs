@@ -113,13 +113,6 @@ namespace DiscrimSDK
                         mPlugIn = FindInterface(DLL);
                         if (mPlugIn != null)
                         {
-                            Bitmap image = null;
-                            string imageFile = DLLFile.Substring(0, DLLFile.LastIndexOf('.')) + ".png";
-                            if (System.IO.File.Exists(imageFile))
-                            {
-                                image = (Bitmap)Image.FromFile(Path.GetFullPath(imageFile));
-                            }
-
                             mPlugIn.Name = DLL.GetName().Name;
                             mPlugIn.PerformInitialize(mDiscrimApp);
                             mPlugins.Add(mPlugIn);
@@ -127,6 +120,13 @@ namespace DiscrimSDK
                             {
                                 if (OnPlugInLoaded != null)
                                 {
+                                    // The image file is opened only when its bitmap is handed on.
+                                    Bitmap image = null;
+                                    string imageFile = DLLFile.Substring(0, DLLFile.LastIndexOf('.')) + ".png";
+                                    if (System.IO.File.Exists(imageFile))
+                                    {
+                                        image = (Bitmap)Image.FromFile(Path.GetFullPath(imageFile));
+                                    }
                                     OnPlugInLoaded(mPlugIn.Name, image, mPlugIn.ShortcutKey);
                                 }
                                 mAllowed = true;
