@@ -81,20 +81,26 @@ public class clsTreeViewUtils
         settings.IgnoreComments = true;
 
         tv.BeginUpdate();
-        tv.Nodes.Clear();
-        using (XmlReader xReader = XmlReader.Create(sFile, settings))
+        try
         {
-            while (xReader.Read())
+            tv.Nodes.Clear();
+            using (XmlReader xReader = XmlReader.Create(sFile, settings))
             {
-                if (xReader.NodeType == XmlNodeType.Element &&
-                    xReader.Name == TREEVIEW)
+                while (xReader.Read())
                 {
-                    tv.Tag = xReader.GetAttribute(TAG);
-                    AddNodes(tv.Nodes, xReader);
+                    if (xReader.NodeType == XmlNodeType.Element &&
+                        xReader.Name == TREEVIEW)
+                    {
+                        tv.Tag = xReader.GetAttribute(TAG);
+                        AddNodes(tv.Nodes, xReader);
+                    }
                 }
             }
         }
-        tv.EndUpdate();
+        finally
+        {
+            tv.EndUpdate();
+        }
     }
 
     private static void AddNodes(TreeNodeCollection nds, XmlReader xReader)

@@ -1,5 +1,8 @@
 using System;
+using System.Drawing;
 using System.IO;
+using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using RalvoTor;
 using Xunit;
@@ -54,6 +57,70 @@ namespace DiscrimSDK.Tests
             tree.SelectedNode = tree.Nodes[1];
             Assert.Equal(new[] { tree.Nodes[1] }, tree.SelectedNodes);
             Assert.Equal(1, reported);
+        }
+
+        // Raises the protected drag and key handlers as the framework does.
+        private class DropTree : MG_TreeView_MSDD
+        {
+            public DragDropEffects DragOver(TreeNode dragged, TreeNode over, int y)
+            {
+                Cursor.Position = PointToScreen(new Point(over.Bounds.Left + 2, over.Bounds.Top + y));
+                var e = new DragEventArgs(new DataObject(dragged), 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.All, DragDropEffects.Move);
+                OnDragOver(e);
+                return e.Effect;
+            }
+            public void Drop(TreeNode dragged) => OnDragDrop(new DragEventArgs(new DataObject(dragged), 0, 0, 0, DragDropEffects.All, DragDropEffects.Move));
+            public void KeyRelease(Keys key) => OnKeyUp(new KeyEventArgs(key));
+        }
+
+        [Fact]
+        public void DropMovesTheSelectionBelowItsTargetButNotAboveTheLockedRoot()
+        {
+            var tree = new DropTree { Dock = DockStyle.Fill };
+            var form = new Form { Size = new Size(300, 300) };
+            form.Controls.Add(tree);
+            TreeNode root = tree.Nodes.Add("root");
+            TreeNode a = root.Nodes.Add("a");
+            TreeNode b = root.Nodes.Add("b");
+            root.Expand();
+            form.Show();
+            Application.DoEvents();
+            var copies = new System.Collections.Generic.List<bool>();
+            tree.AfterNodeDrag += (sender, nd, copy) => copies.Add(copy);
+            try
+            {
+                tree.SelectedNode = a;
+                Assert.Equal(DragDropEffects.Move, tree.DragOver(a, b, b.Bounds.Height - 1));
+                Assert.Equal(DragDropEffects.None, tree.DragOver(a, root, 1));
+                tree.Drop(a);
+                Assert.Equal(new[] { "a", "b" }, root.Nodes.Cast<TreeNode>().Select(n => n.Text));
+
+                Assert.Equal(DragDropEffects.Move, tree.DragOver(a, b, b.Bounds.Height - 1));
+                tree.Drop(a);
+                Assert.Equal(new[] { "b", "a" }, root.Nodes.Cast<TreeNode>().Select(n => n.Text));
+                Assert.Equal(new[] { false }, copies);
+            }
+            finally
+            {
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void ShiftRangeIntoAnotherBranchSelectsOnlyTheNewNodeAndKeyUpIsRaised()
+        {
+            var tree = new DropTree();
+            TreeNode first = tree.Nodes.Add("O1").Nodes.Add("T1");
+            tree.Nodes[0].Nodes.Add("T2");
+            tree.Nodes.Add("O2");
+            TreeNode other = tree.Nodes.Add("O3");
+            typeof(MG_TreeView_MSDD).GetMethod("addRange", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(tree, new object[] { first, other });
+            Assert.Equal(new[] { other }, tree.SelectedNodes);
+
+            Keys released = Keys.None;
+            tree.KeyUp += (sender, e) => released = e.KeyCode;
+            tree.KeyRelease(Keys.Delete);
+            Assert.Equal(Keys.Delete, released);
         }
     }
 }

@@ -366,7 +366,12 @@ namespace RalvoTor
                 if (diffY < hgt1)
                 {
                     if (IsRootAndExcluded(nodeOver))
+                    {
+                        // Nothing drops above the locked root; the next placeholder is drawn anew.
+                        mDropTarget = null;
+                        lastPlaceHolderCL = Point.Empty;
                         return;
+                    }
 
                     InsertionType = Insertion.Above;
                     y = ndTop;
@@ -410,7 +415,7 @@ namespace RalvoTor
             Graphics g = this.CreateGraphics();
             // draw the placeholder
             if (!multiSelect || InsertionType != Insertion.Into)
-                g.DrawLine(new Pen(Color.Black, 1), new Point(tipX, y), new Point(x2, y));
+                g.DrawLine(Pens.Black, new Point(tipX, y), new Point(x2, y));
 
             Point[] pts = new Point[3];
             pts[0] = new Point(tipX, y - 4);
@@ -468,7 +473,7 @@ namespace RalvoTor
                 if (dragEffect == DragDropEffects.Move)
                     targetBranch.Remove(mColl[i]);
 
-                raiseDragEvent(n, dragEffect == DragDropEffects.Move);
+                raiseDragEvent(n, dragEffect == DragDropEffects.Copy);
 
                 idx = n.Index;
             }
@@ -517,6 +522,10 @@ namespace RalvoTor
             if (from == null || to == null)
                 return;
 
+            // A range holds siblings only, so a node in another branch starts a new one.
+            if (!IsSibling(from, to))
+                from = to;
+
             // Guarantee that fromInx is less than toInx
             int fromInx = from.Index;
             int toInx = to.Index;
@@ -528,6 +537,7 @@ namespace RalvoTor
                 fromInx = to.Index;
             }
 
+            unPaintNodeColl();
             mColl.Clear();
             // Add the nodes from firstInx to lastInx to the currently selected nodes
             for (int i = fromInx; i <= toInx; i++)
@@ -625,7 +635,7 @@ namespace RalvoTor
                 dragEffect = DragDropEffects.Move;
 
             DoDragDrop(e.Item, dragEffect);
-            dragging = true;
+            dragging = false;
         }
 
         protected override void OnDragEnter(DragEventArgs e)
@@ -702,7 +712,7 @@ namespace RalvoTor
 
             DrawPlaceHolder(nodeOver);
 
-            e.Effect = dragEffect;
+            e.Effect = mDropTarget == null ? DragDropEffects.None : dragEffect;
         }
 
         // Handle drag drop
@@ -762,6 +772,7 @@ namespace RalvoTor
         // Cancel a drag n drop operation on escape
         protected override void OnKeyUp(KeyEventArgs e)
         {
+            base.OnKeyUp(e);
             if (e.KeyCode == Keys.Escape)
             {
                 dragging = false;
