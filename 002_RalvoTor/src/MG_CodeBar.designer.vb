@@ -159,7 +159,7 @@ Partial Class MG_CodeBar
         TreeNode3.ToolTipText = "Files opened yesterday"
         TreeNode4.ImageIndex = 3
         TreeNode4.Name = "ndLastWeek"
-        TreeNode4.SelectedImageKey = "Calendar_Week.png"
+        TreeNode4.SelectedImageKey = "Calendar_Week"
         TreeNode4.Text = "Week"
         TreeNode4.ToolTipText = "Files opened within a week"
         TreeNode5.Name = "ndOlder"

@@ -249,6 +249,7 @@ Partial Public Class MG_CodeBar
                 .EndUpdate()
             End With
         Catch ex As Exception
+            tvSnippets.EndUpdate()
             RaiseEvent OnError(ex)
         End Try
     End Sub
@@ -350,8 +351,8 @@ Partial Public Class MG_CodeBar
     End Function
 
     ''' <summary>
-    ''' The snippet case deletes currentSnippetFile, not a path built from nd. The two match when
-    ''' the selected node is the one last clicked.
+    ''' The snippet case deletes the selected node's file, whether it was selected by a click or with
+    ''' the keys.
     ''' </summary>
     Private Sub tsbDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDelete.Click
         Dim nd As TreeNode = tvSnippets.SelectedNode
@@ -364,8 +365,9 @@ Partial Public Class MG_CodeBar
                     End If
                     nd.Remove()
                 Case 1
-                    If System.IO.File.Exists(currentSnippetFile) Then
-                        System.IO.File.Delete(currentSnippetFile)
+                    Dim snippetFile As String = Path.Combine(snippetsRootFolder & nd.Parent.Text, nd.Text & ".rtf")
+                    If System.IO.File.Exists(snippetFile) Then
+                        System.IO.File.Delete(snippetFile)
                     End If
                     nd.Remove()
             End Select
@@ -636,7 +638,7 @@ Partial Public Class MG_CodeBar
             mCodeTreeDataFile = datFile
             TabNavigator.Cursor = Cursors.AppStarting
             ' The combo and refresh button are enabled again in the Finally block of
-            ' LoadExistingTreeFile.
+            ' LoadExistingTreeFile, or by BGW_RunWorkerCompleted when the build fails.
             tscboCodeTree.Enabled = False
             tsbRefreshCodeTree.Enabled = False
             mTreeLoaded = False
@@ -697,6 +699,11 @@ Partial Public Class MG_CodeBar
         If Not mErrorProcessing Then
             If Not mTreeLoaded Then LoadExistingTreeFile(mCodeTreeDataFile)
             RaiseEvent CodeFinishedProcessing(mEditor)
+        Else
+            ' No tree to load: what ProcessTreeAsync turned off is turned on here.
+            TabNavigator.Cursor = Cursors.Default
+            tscboCodeTree.Enabled = True
+            tsbRefreshCodeTree.Enabled = True
         End If
         tsbCancelCodeTreeProcess.Enabled = False
     End Sub
@@ -1133,7 +1140,8 @@ Partial Public Class MG_CodeBar
     End Sub
 
     Private Sub tvBookmarks_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvBookmarks.AfterLabelEdit
-        CType(e.Node.Tag, clsBookmark).Name = e.Label
+        ' Label is Nothing when the edit was cancelled or left the name as it was.
+        If e.Label IsNot Nothing Then CType(e.Node.Tag, clsBookmark).Name = e.Label
     End Sub
 
     ''' <summary>

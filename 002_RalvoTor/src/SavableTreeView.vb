@@ -119,30 +119,33 @@ Public Class SavableTreeView
 
         'Freeze display, necessary since the node structure could be complex!
         Me.BeginUpdate()
-        Me.Nodes.Clear()
+        Try
+            Me.Nodes.Clear()
 
-        'Add Reader declarations
-        Using reader As Xml.XmlReader = System.Xml.XmlReader.Create(sFile, xSetting)
-            With reader
-                Do While .Read()
+            'Add Reader declarations
+            Using reader As Xml.XmlReader = System.Xml.XmlReader.Create(sFile, xSetting)
+                With reader
+                    Do While .Read()
 
-                    ' Fragment conformance lets the reader scan for the TreeView element
-                    ' without requiring a single document root.
-                    If (.NodeType = System.Xml.XmlNodeType.Element) AndAlso (.Name = SavableTreeView.xTREEVIEW) Then
+                        ' Fragment conformance lets the reader scan for the TreeView element
+                        ' without requiring a single document root.
+                        If (.NodeType = System.Xml.XmlNodeType.Element) AndAlso (.Name = SavableTreeView.xTREEVIEW) Then
 
-                        'Set this treeView Tag property
-                        Me.Tag = .GetAttribute(SavableTreeView.xTAG)
+                            'Set this treeView Tag property
+                            Me.Tag = .GetAttribute(SavableTreeView.xTAG)
 
-                        'Begin to read the .xml file and add Parent nodes and all Child nodes
-                        AddNodes(Nodes, reader)
+                            'Begin to read the .xml file and add Parent nodes and all Child nodes
+                            AddNodes(Nodes, reader)
 
-                    End If
+                        End If
 
-                Loop
-            End With
+                    Loop
+                End With
 
-        End Using
-        Me.EndUpdate()
+            End Using
+        Finally
+            Me.EndUpdate()
+        End Try
     End Sub
 
     ''' <summary>

@@ -7,11 +7,11 @@ Public Class CodeBarTests
                                       "O2000" & vbLf & "T3 M6" & vbLf & "M30" & vbLf
 
     ''' <summary>A navigator template: programs, and tool changes inside them.</summary>
-    Private Shared Function TemplateFolder() As String
+    Private Shared Function TemplateFolder(Optional programPattern As String = "O\d+.*?M30") As String
         Dim folder = TempFolder()
         Dim template As New SavableTreeView()
         Dim prog = template.Nodes.Add("Program")
-        prog.Tag = "O\d+.*?M30"
+        prog.Tag = programPattern
         prog.Nodes.Add("Tool").Tag = "T\d+ M6"
         template.SaveTreeViewToXML(Path.Combine(folder, "Mill.xml"))
         Return folder
@@ -63,6 +63,23 @@ Public Class CodeBarTests
             Assert.Same(tree.Nodes(0).Nodes(0), PrivateField(bar, "mLastDrawNode"))
             bar.FindNodeByCharPos(2)
             Assert.Same(tree.Nodes(0), PrivateField(bar, "mLastDrawNode"))
+
+            ' A template whose pattern fails leaves the template choice and Refresh usable.
+            bar.SettingsFolder = TemplateFolder("O(\d+")
+            bar.ProcessTreeAsync(Program, datFile, "editor")
+            Dim until = Date.Now.AddSeconds(20)
+            While bar.tsbCancelCodeTreeProcess.Enabled AndAlso Date.Now < until
+                Application.DoEvents()
+            End While
+            Assert.Single(tree.Nodes)
+            Assert.True(bar.tscboCodeTree.Enabled)
+            Assert.True(bar.tsbRefreshCodeTree.Enabled)
+
+            ' A tree file that cannot be read leaves the tree drawing (Mono counts BeginUpdate in update_stack).
+            Dim broken = Path.Combine(TempFolder(), "broken.xml")
+            File.WriteAllText(broken, "<TreeView><Node Text=")
+            bar.LoadExistingTreeFile(broken)
+            Assert.Equal(0, PrivateField(tree, "update_stack"))
         Finally
             frm.Close()
         End Try
@@ -104,6 +121,16 @@ Public Class CodeBarTests
             bar.SnippetsFolder = root
             Assert.Equal("Folder_1", bar.tvSnippets.Nodes(0).Text)
             Assert.Equal("Home", bar.tvSnippets.Nodes(0).Nodes(0).Text)
+
+            ' Delete takes the file of the snippet selected with the keys, not of the one last clicked.
+            folderNode = bar.tvSnippets.Nodes(0)
+            bar.tvSnippets.SelectedNode = folderNode
+            bar.tsbNewSnippet.PerformClick()
+            RaiseProtected(bar.tvSnippets, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(folderNode.Nodes(0), MouseButtons.Left, 1, 0, 0))
+            bar.tvSnippets.SelectedNode = folderNode.Nodes(1)
+            bar.tsbDelete.PerformClick()
+            Assert.True(File.Exists(Path.Combine(root, "Folder_1", "Home.rtf")))
+            Assert.False(File.Exists(Path.Combine(root, "Folder_1", "Snippet_2.rtf")))
         Finally
             frm.Close()
         End Try

@@ -158,6 +158,9 @@ Public Class ProgramTests
         Assert.Equal("2: T1 M6", editor.Bookmarks(0).Name)
         Assert.Equal({2, 4}, editor.Gutter.Bookmarks)
         Assert.Equal(2, mApp.CodeBar.tvBookmarks.Nodes.Count)
+        ' A label edit left unchanged keeps the name.
+        RaiseProtected(mApp.CodeBar.tvBookmarks, "OnAfterLabelEdit", New NodeLabelEditEventArgs(mApp.CodeBar.tvBookmarks.Nodes(0)))
+        Assert.Equal("2: T1 M6", editor.Bookmarks(0).Name)
 
         mApp.mnuNextBookmark.PerformClick()
         Assert.Equal(2, editor.LineNumber)
