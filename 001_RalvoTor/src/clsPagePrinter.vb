@@ -176,12 +176,12 @@ Friend Class clsPagePrinter
             ' Reserves mHeaderFooterHeight at the top: the column begins below the header and
             ' loses that much height.
             If mHasHeader Then
-                mColumnRectangle.Height -= mHeaderFooterHeight
-                mColumnRectangle.Y = mMarginRectangle.Top + mHeaderFooterHeight
                 mHeaderRectangle.Height = mHeaderFooterHeight
             Else
                 mHeaderRectangle.Height = 0
             End If
+            mColumnRectangle.Y = mMarginRectangle.Top + mHeaderRectangle.Height
+            mColumnRectangle.Height = mMarginRectangle.Height - mHeaderRectangle.Height - mFooterRectangle.Height
         End Set
     End Property
 
@@ -192,11 +192,11 @@ Friend Class clsPagePrinter
         Set(ByVal value As Boolean)
             mHasFooter = value
             If mHasFooter Then
-                mColumnRectangle.Height -= mHeaderFooterHeight
                 mFooterRectangle.Height = mHeaderFooterHeight
             Else
                 mFooterRectangle.Height = 0
             End If
+            mColumnRectangle.Height = mMarginRectangle.Height - mHeaderRectangle.Height - mFooterRectangle.Height
         End Set
     End Property
 

@@ -356,11 +356,6 @@ Partial Friend Class frmApp
         frmToolbarManager.RestoreToolStrip(ToolStripMain)
         frmToolbarManager.RestoreToolStrip(ToolStripUser)
         frmToolbarManager.RestoreToolStrip(ToolStripQuickFind)
-        For Each strip As ToolStrip In {ToolStripMain, ToolStripUser}
-            For Each item As ToolStripItem In strip.Items
-                item.Visible = CBool(item.Tag)
-            Next
-        Next
         FitToolStrips()
         mnuMainToolBarVisible.Checked = ToolStripMain.Visible
         mnuUserToolBarVisible.Checked = ToolStripUser.Visible

@@ -61,7 +61,7 @@ Friend Class frmExceptions
         Dim postData As Byte()
         Dim logFileName As String
 
-        mLogger.UserInfo = My.User.Name & "-" & LicenseForm.CustomerEmail
+        mLogger.UserInfo = My.User.Name & "-" & txtEmail.Text
 
         ' Upload failures are ignored so the support e-mail still opens.
         Try

@@ -240,8 +240,8 @@ Partial Class frmSearchReplace
             If mFirstMatch Then
                 Dim searchStartPos As Integer
                 If cboScope.SelectedIndex = 0 Then 'selection
-                    mRangeStart = mMgRtb.SelectionStart
-                    mRangeLen = mMgRtb.SelectionLength
+                    ' The range is the selection SetRange took from the user; the search's own
+                    ' selections (a match, or none after the last one) do not change it.
                     searchStartPos = mRangeStart
                 Else 'whole file
                     mRangeStart = 0
@@ -301,7 +301,7 @@ Partial Class frmSearchReplace
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Resources.msgSearchSyntaxError)
         Finally
-            mMgRtb.AllowApply = True
+            mMgRtb.AllowApply = False
             mProcessing = False
         End Try
     End Function
@@ -445,6 +445,8 @@ Partial Class frmSearchReplace
 
             FindStatus.Refresh()
         Catch ex As Exception
+            ' A failure inside the locked update does not leave the box locked.
+            mMgRtb.UnLock()
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Resources.msgSearchSyntaxError)
         Finally
             Me.Cursor = Cursors.Default
@@ -543,6 +545,8 @@ Partial Class frmSearchReplace
 #Region " rdoSimple "
 
     Private Sub rdoSearchType_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoSimple.CheckedChanged, rdoWildcard.CheckedChanged, rdoRegex.CheckedChanged
+        ' Like the other options, a new mode starts a fresh search.
+        mFirstMatch = True
         If rdoSimple.Checked Then
             mMatchMode = clsColorScheme.MatchType.Simple
         ElseIf rdoWildcard.Checked Then

@@ -308,6 +308,7 @@ Partial Friend Class frmSetup
 
         Catch ex As Exception
             mLog.LogError(ex)
+            tvShortcuts.EndUpdate()
         End Try
     End Sub
 
@@ -327,6 +328,7 @@ Partial Friend Class frmSetup
             ' Escape removes the combination instead of being assigned as one.
             mCurShortcutKey.KeyCombo = Keys.None
             tvShortcuts.SelectedNode.Tag = mCurShortcutKey
+            Me.DirtyMenus = True
             Exit Sub
         End If
 
@@ -337,7 +339,7 @@ Partial Friend Class frmSetup
         'Verify that this key combination isn't already mapped
         'to a different menu item
         Dim AlreadyAssigned As String = KeyComboExists(e.KeyData)
-        If AlreadyAssigned.Length > 0 Then
+        If AlreadyAssigned.Length > 0 AndAlso e.KeyData <> mCurShortcutKey.KeyCombo Then
             txtShortcutAlreadyAssigned.Text = AlreadyAssigned
             txtShortcutAlreadyAssigned.BackColor = Color.Red
             txtShortcutKeys.Clear()

@@ -76,10 +76,8 @@ Partial Friend Class frmSetup
 
         Dim Fnt As Font
         Dim pts As Int32 = 10
-        ' An empty size gives 10 points. Int32.Parse throws on text that is not a number.
-        If cboSize.Text.Length > 0 Then
-            pts = Int32.Parse(cboSize.Text)
-        End If
+        ' An empty size, or one that is not a whole number of points, gives 10 points.
+        If Not Int32.TryParse(cboSize.Text, pts) OrElse pts < 1 Then pts = 10
 
         Dim f As FontStyle = FontStyle.Regular
         ' Bold replaces Regular, and the other styles are added to it.
@@ -315,8 +313,12 @@ Partial Friend Class frmSetup
             Dim nd As TreeNode
 
             ' The name is taken from the current scheme count. With 3 schemes, the new one is
-            ' named "NEW_3".
-            NewName = "NEW_" & cboScheme.Items.Count
+            ' named "NEW_3", or the next free number when that file exists.
+            Dim number As Integer = cboScheme.Items.Count
+            While IO.File.Exists(IO.Path.Combine(SchemeFolder, "NEW_" & number & ".xml"))
+                number += 1
+            End While
+            NewName = "NEW_" & number
 
             ndBackColor.Tag = New clsOneSetting(STR_DocumentBackColor, _
                                 "Background color", "", fnt, clr, _
@@ -335,6 +337,10 @@ Partial Friend Class frmSetup
                                 "Text range highlight box", "", _
                                 fnt, clr, _
                               False)
+            ' The general values kept aside for saving follow the new entries, as loading does.
+            mDocumentBackColor = clr : mGutterBackColor = clr : mBookmarkColor = clr : mTextRangeBoxColor = clr
+            mGutterTextSettings = CType(ndGutterText.Tag, clsOneSetting)
+            mTextRangeBoxSettings = CType(ndTextRangeBox.Tag, clsOneSetting)
 
             ndStd.Nodes.Clear()
 
@@ -749,11 +755,15 @@ Partial Friend Class frmSetup
     End Sub
     Private Sub txtUndoLimit_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtUndoLimit.KeyPress
 
-        ' KeyPress fires before the typed character is added, so this checks the text as it was
-        ' before the keystroke. Values above 100000 are set back to 100000.
-        If Val(txtUndoLimit.Text) > 100000 Then
-            txtUndoLimit.Text = 100000
-        End If
+        ' KeyPress fires before the typed character is added, so this checks the text as the
+        ' keystroke would leave it. Values above 100000 are set back to 100000 and the key dropped.
+        With txtUndoLimit
+            If Val(.Text.Remove(.SelectionStart, .SelectionLength).Insert(.SelectionStart, eventArgs.KeyChar)) > 100000 Then
+                .Text = 100000
+                .SelectionStart = .TextLength
+                eventArgs.Handled = True
+            End If
+        End With
 
     End Sub
 
@@ -863,6 +873,8 @@ Partial Friend Class frmSetup
             Dim nd As TreeNode
             For Each nd In tvCodes.SelectedNodes
                 Dim one As clsOneSetting = CType(nd.Tag, clsOneSetting)
+                ' A group node among the selection has no setting of its own.
+                If one Is Nothing Then Continue For
                 one.Color = cboColor.SelectedColor
                 one.Font = fnt
                 one = Nothing
@@ -887,11 +899,9 @@ Partial Friend Class frmSetup
 
         ' With nothing selected, the new entry takes its font and colour from the first general
         ' entry.
-        If mSelNodeSettings Is Nothing Then
-            mSelNodeSettings = CType(ndGeneral.Nodes(0).Tag, clsOneSetting)
-        End If
+        Dim source As clsOneSetting = If(mSelNodeSettings, CType(ndGeneral.Nodes(0).Tag, clsOneSetting))
 
-        AddCustomSetting("NEW", "description", mSelNodeSettings.Font, mSelNodeSettings.Color)
+        AddCustomSetting("NEW", "description", source.Font, source.Color)
         DirtyScheme = True
 
     End Sub

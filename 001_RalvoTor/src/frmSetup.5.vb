@@ -426,9 +426,13 @@ Partial Friend Class frmSetup
                     Me.bCodeTreeNameChangedAfterLoad = False
                 Case "tsbNewCodeNavigator"
                     If Not IsLicensed(enumLevel.All) Then Exit Sub
-                    ' The name counts the existing entries, e.g. 3 navigators give NEW_3.xml, and
-                    ' it starts from the tree currently shown.
-                    sCurrentName = "NEW_" & Me.cboCodeNavigatorNames.Items.Count
+                    ' The name counts the existing entries, e.g. 3 navigators give NEW_3.xml (or the
+                    ' next free number when that file exists), and it starts from the tree currently shown.
+                    iIndex = Me.cboCodeNavigatorNames.Items.Count
+                    While File.Exists(NavigatorSettingsFolder & "NEW_" & iIndex & ".xml")
+                        iIndex += 1
+                    End While
+                    sCurrentName = "NEW_" & iIndex
                     Me.tvNavCodeTree.SaveXML(NavigatorSettingsFolder & sCurrentName & ".xml")
                     ' reload the combo with the new values
                     clsUtils.LoadComboNames(NavigatorSettingsFolder, Me.cboCodeNavigatorNames, "*.xml")
@@ -516,8 +520,9 @@ Partial Friend Class frmSetup
 
     Private Sub NumberOnly_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtHighlightMatchThreshold.KeyPress, txtFileThreshold.KeyPress
         Dim Filter As String = "1234567890"
-        ' Any character outside 0-9 is swallowed by setting Handled.
-        e.Handled = Not Filter.Contains(e.KeyChar)
+        ' Any character outside 0-9 is swallowed by setting Handled; Backspace and other control
+        ' keys still edit.
+        e.Handled = Not (Filter.Contains(e.KeyChar) OrElse Char.IsControl(e.KeyChar))
     End Sub
 
 #End Region

@@ -109,8 +109,11 @@ Friend Class frmToolbarManager
             For i As Integer = 0 To tButtons.Count - 1
                 ' Each entry has the form "Name|True", as written by SaveToolStrip.
                 parts = tButtons(i).Split("|"c)
+                ' A name the strip no longer holds is skipped.
+                If Not ts.Items.ContainsKey(parts(0)) Then Continue For
                 MoveButtonTo(ts, parts(0), i)
                 ts.Items.Item(parts(0)).Tag = CBool(parts(1))
+                ts.Items.Item(parts(0)).Visible = CBool(parts(1))
             Next
         End If
         ts.ResumeLayout()
@@ -125,7 +128,7 @@ Friend Class frmToolbarManager
 #Region "Events"
     Private Sub tvTb_AfterCheck(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvTb.AfterCheck
         ' Checks set from code, such as those made in Init, must not write back into the toolbar.
-        If e.Action <> Windows.Forms.TreeViewAction.ByMouse Then Exit Sub
+        If e.Action = Windows.Forms.TreeViewAction.Unknown Then Exit Sub
         mTb.Items.Item(e.Node.Name).Visible = e.Node.Checked
         ' Tag holds visibility; stored as text so SaveToolStrip writes "True" or "False".
         mTb.Items.Item(e.Node.Name).Tag = CStr(e.Node.Checked)

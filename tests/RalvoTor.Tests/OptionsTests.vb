@@ -46,6 +46,33 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub CustomEntryAddedFromItsGroupAndApplyToAllLeaveOtherEntriesAndAnOddSizeAlone()
+        mOptions.tabsSettings.SelectedTab = mOptions.TabSchemes
+        mOptions.cboScheme.SelectedIndex = mOptions.cboScheme.FindStringExact("TestOptions")
+        Application.DoEvents()
+        Dim background = mOptions.tvCodes.Nodes("General").Nodes(0)
+        Dim backgroundSetting = CType(background.Tag, clsOneSetting)
+        Dim description = backgroundSetting.Description
+        Dim custom = mOptions.tvCodes.Nodes("Custom")
+        Dim customCount = custom.Nodes.Count
+        mOptions.tvCodes.SelectedNode = custom
+        mOptions.btnAddCustom.PerformClick()
+        Assert.Equal(customCount + 1, custom.Nodes.Count)
+        mOptions.cboSize.Text = "big"
+        mOptions.tvCodes.SelectedNode = background
+        Assert.Equal(description, backgroundSetting.Description)
+        Assert.Equal(10, CType(custom.Nodes(customCount).Tag, clsOneSetting).Font.Size)
+
+        mOptions.tvCodes.SelectedNode = custom.Nodes(0)
+        ' As a Ctrl+click on the group adds it to the selection.
+        mOptions.tvCodes.SelectedNodes.Add(custom)
+        RaiseProtected(mOptions.tvCodes, "raiseMultiSelect", 2)
+        mOptions.cboColor.SelectedColor = Color.Teal
+        mOptions.btnApplyToAll.PerformClick()
+        Assert.Equal(Color.Teal.ToArgb(), CType(custom.Nodes(0).Tag, clsOneSetting).Color.ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub NavigatorNodeIsAddedAndSaved()
         mOptions.tabsSettings.SelectedTab = mOptions.TabCodeNavigator
         mOptions.cboCodeNavigatorNames.SelectedIndex = mOptions.cboCodeNavigatorNames.FindStringExact("TestOptions")
@@ -107,6 +134,8 @@ Public Class OptionsTests
         RaiseProtected(mOptions.txtShortcutKeys, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.N))
         Assert.Equal("New", mOptions.txtShortcutAlreadyAssigned.Text)
         Assert.Equal("", mOptions.txtShortcutKeys.Text)
+        RaiseProtected(mOptions.txtShortcutKeys, "OnKeyDown", New KeyEventArgs(Keys.Escape))
+        Assert.True(mOptions.DirtyMenus)
         RaiseProtected(mOptions.txtShortcutKeys, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.Shift Or Keys.F7))
         Assert.Equal("Ctrl+Shift+F7", mOptions.txtShortcutKeys.Text)
         mOptions.tsbSaveMenu.PerformClick()

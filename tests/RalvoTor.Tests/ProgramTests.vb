@@ -72,6 +72,30 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub ToolbarRestoreHidesButtonsSavedHiddenAndSkipsANameTheBarNoLongerHas()
+        Dim strip = mApp.ToolStripMain
+        Dim saved As New Specialized.StringCollection()
+        For Each item As ToolStripItem In strip.Items
+            saved.Add(item.Name & "|" & (item IsNot strip.Items(1)).ToString())
+        Next
+        saved(0) = "gone|True"
+        Dim settings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim before = settings.ToolStripMainButtons
+        settings.ToolStripMainButtons = saved
+        Try
+            frmToolbarManager.RestoreToolStrip(strip)
+            Assert.False(strip.Items(1).Available)
+            Assert.True(strip.Items(2).Available)
+        Finally
+            settings.ToolStripMainButtons = before
+            For Each item As ToolStripItem In strip.Items
+                item.Tag = True
+                item.Visible = True
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OpeningAMissingFileLeavesNoDocumentAndLogsTheError()
         Dim log = MG_ExceptionLogger.clsLogger.Instance()
         Dim logged = log.Exceptions.Count

@@ -62,6 +62,19 @@ Public Class SearchPrintTests
         Assert.Equal({4, 9, 23, 27}, FindAll(editor, 4))
         FindDialog("X1[02]\b", clsColorScheme.MatchType.Regex, False)
         Assert.Equal({4, 9, 23, -1}, FindAll(editor, 4))
+        ' A mode chosen between two Find Next clicks searches anew in that mode.
+        Dim dlg = FindDialog("X1[02]", clsColorScheme.MatchType.Regex, False)
+        Assert.Equal({4, 9}, FindAll(editor, 2))
+        dlg.rdoSimple.Checked = True
+        Assert.Equal({-1}, FindAll(editor, 1))
+    End Sub
+
+    <Fact>
+    Public Sub FindNextWithinASelectionWrapsToItsStartAgain()
+        Dim editor = OpenText("X1 Y1" & vbLf & "X1 Y1" & vbLf & "X1 Y1" & vbLf & "X1 Y1")
+        editor.RTB1.Select(editor.RTB1.GetFirstCharIndexFromLine(1), 12)
+        FindDialog("X1", clsColorScheme.MatchType.Simple, False)
+        Assert.Equal({6, 12, -1, 6}, FindAll(editor, 4))
     End Sub
 
     <Fact>
@@ -105,8 +118,12 @@ Public Class SearchPrintTests
             Assert.Equal(2, printer.TotalPages)
             Assert.Equal(1, printer.CurPage)
             Assert.True(printer.HasHeader)
+            Dim column = CType(PrivateField(printer, "mColumnRectangle"), RectangleF)
             Assert.True(printer.PrintOnePage(g))
             Assert.False(printer.PrintOnePage(g))
+            ' Each page keeps the column area between the header and the footer that it was laid out in.
+            Dim printed = CType(PrivateField(printer, "mColumnRectangle"), RectangleF)
+            Assert.Equal({column.Top, column.Bottom}, {printed.Top, printed.Bottom})
         End Using
     End Sub
 
