@@ -581,6 +581,7 @@ Friend Class clsPagePrinter
                 g.DrawLine(p, mGutterRectangle.Left + 4, (startglyphy), mGutterRectangle.Left + 8, startglyphy - 3)
 
             End If
+            p.Dispose()
         End If
 
     End Sub
