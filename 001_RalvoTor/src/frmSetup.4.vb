@@ -314,11 +314,7 @@ Partial Friend Class frmSetup
 
             ' The name is taken from the current scheme count. With 3 schemes, the new one is
             ' named "NEW_3", or the next free number when that file exists.
-            Dim number As Integer = cboScheme.Items.Count
-            While IO.File.Exists(IO.Path.Combine(SchemeFolder, "NEW_" & number & ".xml"))
-                number += 1
-            End While
-            NewName = "NEW_" & number
+            NewName = FreeNewName(SchemeFolder, cboScheme.Items.Count)
 
             ndBackColor.Tag = New clsOneSetting(STR_DocumentBackColor, _
                                 "Background color", "", fnt, clr, _
@@ -488,6 +484,13 @@ Partial Friend Class frmSetup
             Return ""
         End Try
 
+    End Function
+    ''' <summary>"NEW_" with the first number from start whose .xml file the folder does not hold.</summary>
+    Private Shared Function FreeNewName(ByVal folder As String, ByVal start As Integer) As String
+        While IO.File.Exists(IO.Path.Combine(folder, "NEW_" & start & ".xml"))
+            start += 1
+        End While
+        Return "NEW_" & start
     End Function
     Private Sub AddCustomSetting(ByVal text As String, ByVal desc As String, ByVal fnt As Font, ByVal foreClr As Color)
 

@@ -428,11 +428,7 @@ Partial Friend Class frmSetup
                     If Not IsLicensed(enumLevel.All) Then Exit Sub
                     ' The name counts the existing entries, e.g. 3 navigators give NEW_3.xml (or the
                     ' next free number when that file exists), and it starts from the tree currently shown.
-                    iIndex = Me.cboCodeNavigatorNames.Items.Count
-                    While File.Exists(NavigatorSettingsFolder & "NEW_" & iIndex & ".xml")
-                        iIndex += 1
-                    End While
-                    sCurrentName = "NEW_" & iIndex
+                    sCurrentName = FreeNewName(NavigatorSettingsFolder, Me.cboCodeNavigatorNames.Items.Count)
                     Me.tvNavCodeTree.SaveXML(NavigatorSettingsFolder & sCurrentName & ".xml")
                     ' reload the combo with the new values
                     clsUtils.LoadComboNames(NavigatorSettingsFolder, Me.cboCodeNavigatorNames, "*.xml")
