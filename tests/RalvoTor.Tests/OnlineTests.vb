@@ -13,7 +13,7 @@ Public Class OnlineTests
 
     Private Shared Function StartServer() As StatusServer
         Dim started As New StatusServer(Store, 0, "9.0.0.0")
-        Dim settings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim settings As Object = ProgramSettings()
         settings.Item("Discriminator_com_velsavik_www_MG_Status") = started.Url
         Return started
     End Function

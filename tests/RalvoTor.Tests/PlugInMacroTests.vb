@@ -5,8 +5,7 @@ Public Class PlugInMacroTests
     Implements IDisposable
 
     Private ReadOnly mApp As frmApp
-    ' The program's settings; MG_CodeBar has a settings class of the same name.
-    Private ReadOnly mSettings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+    Private ReadOnly mSettings As Object = ProgramSettings()
     Private ReadOnly mAllowPlugIns As Boolean = mSettings.AllowPlugIns
 
     Public Sub New()

@@ -79,7 +79,7 @@ Public Class ProgramTests
             saved.Add(item.Name & "|" & (item IsNot strip.Items(1)).ToString())
         Next
         saved(0) = "gone|True"
-        Dim settings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim settings As Object = ProgramSettings()
         Dim before = settings.ToolStripMainButtons
         settings.ToolStripMainButtons = saved
         Try

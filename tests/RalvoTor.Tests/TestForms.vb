@@ -16,6 +16,11 @@ Module TestForms
         RalvoTor.clsUtils.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data"), RalvoTor.DatPath, False)
     End Sub
 
+    ''' <summary>The program's settings (late bound: MG_CodeBar has a settings class of the same name).</summary>
+    Function ProgramSettings() As Object
+        Return GetType(RalvoTor.frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+    End Function
+
     Function ShowOn(ParamArray controls As Control()) As Form
         Dim frm As New Form With {.Width = 600, .Height = 400, .ShowInTaskbar = False}
         frm.Controls.AddRange(controls)

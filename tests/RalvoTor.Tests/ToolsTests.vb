@@ -31,7 +31,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub CompareHandsAnUnsavedDocumentOverWithTheLineBreaksSaveWrites()
-        Dim settings As Object = GetType(frmApp).Assembly.GetType("RalvoTor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Dim settings As Object = ProgramSettings()
         Dim diffProgram As String = settings.DiffProgram
         ' cp copies the document's copy over the chosen file, which then holds what a diff program gets.
         Dim chosen = Path.Combine(TempFolder(), "saved.nc")
