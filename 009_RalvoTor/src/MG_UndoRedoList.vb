@@ -23,7 +23,7 @@ Public Class MG_UndoRedoList
     Private components As IContainer
     Private mListBox As ListBox
     Private lastSelectedIndex As Integer = -1
-    Private dropButton As ToolStripDropDown
+    Private listDropDown As ToolStripDropDown
 
     ''' <summary>
     ''' Defines RangeClick Event
@@ -90,22 +90,22 @@ Public Class MG_UndoRedoList
         }
 
         AddHandler mListBox.MouseDown, AddressOf ListBox_MouseDown
-        AddHandler mListBox.MouseLeave, AddressOf listBox_MouseLeave
+        AddHandler mListBox.MouseLeave, AddressOf ListBox_MouseLeave
 
-        dropButton = New ToolStripDropDown
+        listDropDown = New ToolStripDropDown
 
-        DropDown = dropButton
+        DropDown = listDropDown
         DropDown.Padding = Padding.Empty
 
         ' Without this the tooltip would show Text instead of the latest action.
         Me.AutoToolTip = False
 
-        Dim cliHost As New ToolStripControlHost(mListBox) With {
+        Dim listHost As New ToolStripControlHost(mListBox) With {
             .AutoSize = False,
             .Margin = Padding.Empty
         }
 
-        DropDownItems.Add(cliHost)
+        DropDownItems.Add(listHost)
         ' Stays disabled until AddItem gives it an entry.
         Enabled = False
     End Sub
@@ -218,11 +218,11 @@ Public Class MG_UndoRedoList
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub listBox_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub ListBox_MouseLeave(sender As Object, e As EventArgs)
         ' Reset here so a later click on no row does not report an index from an earlier
         ' drop-down.
         lastSelectedIndex = -1
-        dropButton.Hide()
+        listDropDown.Hide()
     End Sub
 
     ''' <summary>
