@@ -236,7 +236,7 @@ Public Class MG_NumberGutter
         Width = CInt(mLineNumbersSize.Width + 4)
         ' A new width raises Resize, whose Init has already allocated the buffer at this size.
         If mGfxBuff IsNot Nothing Then Exit Sub
-        mLineRectangle.Width = CInt(Width)
+        mLineRectangle.Width = Width
         With mContext
             ' The context serves the allocation from its own buffer only while the request fits
             ' MaximumBuffer, so it is kept one pixel larger than the control.
@@ -266,7 +266,7 @@ Public Class MG_NumberGutter
         ' every stored rectangle 30 px higher.
         mScrollShift -= offset
         lineRect.X = 0
-        lineRect.Width = CInt(Width)
+        lineRect.Width = Width
         mGutterSurface.Clear(BackColor)
 
         ' If a number is at least three lines tall it cannot fit, so an X is drawn across the
@@ -297,9 +297,8 @@ Public Class MG_NumberGutter
     End Sub
 
     Public Sub BuildGutterList(tbBase As System.Windows.Forms.TextBoxBase, firstVisLine As Integer, lastVisLine As Integer)
-        Dim lnTxt As System.Windows.Forms.TextBoxBase
-        Dim tCnt As Integer
-        Dim lnCnt As Integer
+        Dim nextLineChar As Integer
+        Dim firstLineChar As Integer
         Dim lineheight As Single
         Dim gLine As LineToDraw
         Dim firstLineStart As Single
@@ -312,18 +311,17 @@ Public Class MG_NumberGutter
         If mGutterSurface Is Nothing Then Init()
         If mGutterSurface Is Nothing Then Exit Sub
         mGutterSurface.Clear(BackColor)
-        lnTxt = tbBase
         FirstVisibleLine = firstVisLine : LastVisibleLine = lastVisLine
-        lnCnt = lnTxt.GetFirstCharIndexFromLine(FirstVisibleLine)
-        tCnt = lnTxt.GetFirstCharIndexFromLine(FirstVisibleLine + 1)
-        firstLineStart = lnTxt.GetPositionFromCharIndex(lnCnt).Y
-        secondLineStart = lnTxt.GetPositionFromCharIndex(tCnt).Y
+        firstLineChar = tbBase.GetFirstCharIndexFromLine(FirstVisibleLine)
+        nextLineChar = tbBase.GetFirstCharIndexFromLine(FirstVisibleLine + 1)
+        firstLineStart = tbBase.GetPositionFromCharIndex(firstLineChar).Y
+        secondLineStart = tbBase.GetPositionFromCharIndex(nextLineChar).Y
         ' A first line that starts above the top is partly hidden, so measuring begins at the next
         ' line.
         If firstLineStart < 0 Then
             firstLineStart = secondLineStart
-            tCnt = lnTxt.GetFirstCharIndexFromLine(FirstVisibleLine + 2)
-            secondLineStart = lnTxt.GetPositionFromCharIndex(tCnt).Y
+            nextLineChar = tbBase.GetFirstCharIndexFromLine(FirstVisibleLine + 2)
+            secondLineStart = tbBase.GetPositionFromCharIndex(nextLineChar).Y
             FirstVisibleLine += 1
         End If
         lineheight = secondLineStart - firstLineStart
@@ -346,11 +344,11 @@ Public Class MG_NumberGutter
                 ' Without optimization each line's real position is read, so mixed font sizes stay
                 ' aligned. With it a constant height is added.
                 If Not IsOptimized Then
-                    tCnt = lnTxt.GetFirstCharIndexFromLine(idx + 1)
+                    nextLineChar = tbBase.GetFirstCharIndexFromLine(idx + 1)
                     ' GetFirstCharIndexFromLine returns -1 past the last line, so the previous
                     ' start is reused.
-                    If tCnt > -1 Then
-                        secondLineStart = lnTxt.GetPositionFromCharIndex(tCnt).Y
+                    If nextLineChar > -1 Then
+                        secondLineStart = tbBase.GetPositionFromCharIndex(nextLineChar).Y
                         lineheight = secondLineStart - firstLineStart
                         mLineRectangle.Y = secondLineStart - lineheight
                     Else
@@ -362,7 +360,7 @@ Public Class MG_NumberGutter
                     mLineRectangle.Height = lineheight
 
                 End If
-                lnCnt = tCnt
+                firstLineChar = nextLineChar
                 firstLineStart = secondLineStart
                 If lineheight > 0 Then
                     gLine.rect = mLineRectangle
@@ -386,7 +384,6 @@ Public Class MG_NumberGutter
 
 
         End If
-        lnTxt = Nothing
         DrawGutterList(0)
     End Sub
 
