@@ -544,9 +544,9 @@ Public Class MG_RichTextBox
 
     Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
         Select Case e.KeyChar
-            Case ChrW(8)
+            Case ControlChars.Back
                 SetPending(My.Resources.msgBackspace)
-            Case ChrW(13), ChrW(10)
+            Case ControlChars.Cr, ControlChars.Lf
                 SetPending(My.Resources.msgReturn)
             Case Is >= " "c
                 If mPendingAction Is Nothing Then SetPending(My.Resources.msgTyping)
