@@ -6,10 +6,6 @@ namespace DiscrimSDK
     [EditorBrowsable(EditorBrowsableState.Never)]
     public class DiscrimPlugIn : IDiscrimPlugIn
     {
-        private IDiscrimPlugIn.InitializeEventHandler InitializeEvent;
-        private IDiscrimPlugIn.OnClickEventHandler OnClickEvent;
-        private IDiscrimPlugIn.TerminateEventHandler TerminateEvent;
-
         internal IDiscrimApp mDiscrimApp;
         public IDiscrimApp DiscrimApp
         {
@@ -46,21 +42,9 @@ namespace DiscrimSDK
         }
 
         #region "Plugin Events"
-        public event IDiscrimPlugIn.InitializeEventHandler Initialize
-        {
-            add { InitializeEvent += value; }
-            remove { InitializeEvent -= value; }
-        }
-        public event IDiscrimPlugIn.OnClickEventHandler OnClick
-        {
-            add { OnClickEvent += value; }
-            remove { OnClickEvent -= value; }
-        }
-        public event IDiscrimPlugIn.TerminateEventHandler Terminate
-        {
-            add { TerminateEvent += value; }
-            remove { TerminateEvent -= value; }
-        }
+        public event IDiscrimPlugIn.InitializeEventHandler Initialize;
+        public event IDiscrimPlugIn.OnClickEventHandler OnClick;
+        public event IDiscrimPlugIn.TerminateEventHandler Terminate;
         #endregion
 
         #region "Public Plugin Methods"
@@ -68,9 +52,9 @@ namespace DiscrimSDK
         [EditorBrowsable(EditorBrowsableState.Never)]
         public void PerformClick(string name)
         {
-            if (OnClickEvent != null)
+            if (OnClick != null)
             {
-                OnClickEvent(name);
+                OnClick(name);
             }
         }
 
@@ -78,18 +62,18 @@ namespace DiscrimSDK
         public void PerformInitialize(IDiscrimApp App)
         {
             mDiscrimApp = App;
-            if (InitializeEvent != null)
+            if (Initialize != null)
             {
-                InitializeEvent(mDiscrimApp);
+                Initialize(mDiscrimApp);
             }
         }
 
         [EditorBrowsable(EditorBrowsableState.Never)]
         public void PerformTerminate()
         {
-            if (TerminateEvent != null)
+            if (Terminate != null)
             {
-                TerminateEvent();
+                Terminate();
             }
         }
 

@@ -40,12 +40,12 @@ namespace DiscrimSDK
             mDiscrimApp = mdi;
         }
 
-        private static bool mAllowed = false;
+        private static bool mLoaded = false;
         public static bool Loaded
         {
             get
             {
-                return mAllowed;
+                return mLoaded;
             }
         }
 
@@ -129,7 +129,7 @@ namespace DiscrimSDK
                                     }
                                     OnPlugInLoaded(mPlugIn.Name, image, mPlugIn.ShortcutKey);
                                 }
-                                mAllowed = true;
+                                mLoaded = true;
                             }
                         }
                     }
@@ -149,20 +149,18 @@ namespace DiscrimSDK
             bool allowed = true;
             if (mPlugIn.GetType().GetCustomAttributes(typeof(System.ComponentModel.BrowsableAttribute), false).Length > 0)
             {
-                allowed = ((System.ComponentModel.BrowsableAttribute)(mPlugIn.GetType().GetCustomAttributes(typeof(System.ComponentModel.BrowsableAttribute), false)[0])).Browsable;
+                allowed = ((System.ComponentModel.BrowsableAttribute)mPlugIn.GetType().GetCustomAttributes(typeof(System.ComponentModel.BrowsableAttribute), false)[0]).Browsable;
             }
             return allowed;
         }
 
         private DiscrimPlugIn FindInterface(Assembly DLL)
         {
-            object returnObj;
             foreach (Type T in DLL.GetTypes())
             {
-                if (!(T.GetInterface("IDiscrimPlugIn") == null))
+                if (T.GetInterface("IDiscrimPlugIn") != null)
                 {
-                    returnObj = DLL.CreateInstance(T.FullName, true);
-                    return ((DiscrimPlugIn)returnObj);
+                    return (DiscrimPlugIn)DLL.CreateInstance(T.FullName, true);
                 }
             }
             return null;
