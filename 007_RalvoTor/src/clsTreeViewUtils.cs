@@ -117,7 +117,7 @@ public class clsTreeViewUtils
                     TreeNode nd = new TreeNode();
                     nds.Add(nd);
 
-                    LoadNodeData(ref nd, xReader);
+                    LoadNodeData(nd, xReader);
 
                     if (!xReader.IsEmptyElement)
                         AddNodes(nd.Nodes, xReader);
@@ -126,7 +126,7 @@ public class clsTreeViewUtils
         }
     }
 
-    private static void LoadNodeData(ref TreeNode nd, XmlReader xReader)
+    private static void LoadNodeData(TreeNode nd, XmlReader xReader)
     {
         nd.Name = xReader.GetAttribute(NAME);
         nd.Text = xReader.GetAttribute(TEXT);

@@ -37,7 +37,7 @@ namespace RalvoTor
 
         private System.Timers.Timer tmrExpand;
 
-        private System.Timers.Timer tmrAutoScoll;
+        private System.Timers.Timer tmrAutoScroll;
 
         #endregion
 
@@ -61,22 +61,22 @@ namespace RalvoTor
         private void InitializeComponent()
         {
             this.tmrExpand = new System.Timers.Timer();
-            this.tmrAutoScoll = new System.Timers.Timer();
+            this.tmrAutoScroll = new System.Timers.Timer();
 
             ((System.ComponentModel.ISupportInitialize)(this.tmrExpand)).BeginInit();
-            ((System.ComponentModel.ISupportInitialize)(this.tmrAutoScoll)).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.tmrAutoScroll)).BeginInit();
             this.SuspendLayout();
 
             this.tmrExpand.AutoReset = false;
             this.tmrExpand.Interval = 1000D;
             this.tmrExpand.SynchronizingObject = this;
             this.tmrExpand.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrExpand_Elapsed);
-            this.tmrAutoScoll.AutoReset = false;
-            this.tmrAutoScoll.SynchronizingObject = this;
-            this.tmrAutoScoll.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrAutoScoll_Elapsed);
+            this.tmrAutoScroll.AutoReset = false;
+            this.tmrAutoScroll.SynchronizingObject = this;
+            this.tmrAutoScroll.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrAutoScoll_Elapsed);
 
             ((System.ComponentModel.ISupportInitialize)(this.tmrExpand)).EndInit();
-            ((System.ComponentModel.ISupportInitialize)(this.tmrAutoScoll)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.tmrAutoScroll)).EndInit();
             this.ResumeLayout(false);
         }
 
@@ -286,10 +286,7 @@ namespace RalvoTor
             }
             else if (Shift)
             {
-                TreeNode fnd = m_firstNode;
-                TreeNode tnd = e.Node;
-
-                addRange(fnd, tnd);
+                addRange(m_firstNode, e.Node);
 
                 paintNodeColl();
 
@@ -322,14 +319,12 @@ namespace RalvoTor
 
             // Get the displacemnt between the cursor and the top of nodeOver
             Point pt = this.PointToClient(Cursor.Position);
-            int mY = pt.Y;
             Rectangle r = nodeOver.Bounds;
-            diffY = mY - r.Top;
+            diffY = pt.Y - r.Top;
 
             // calculate x coords
             PosOffset = 8;
             NegOffset = PosOffset;
-            multiSelect = true;
 
             Size sz;
             if (ImageList != null)
@@ -346,14 +341,11 @@ namespace RalvoTor
                 }
             }
 
-            r = nodeOver.Bounds;
             tipX = r.Left - NegOffset;
 
-            r = nodeOver.Bounds;
             x2 = r.Right + PosOffset;
 
             InsertionType = Insertion.Into;
-            r = nodeOver.Bounds;
 
             int hgt = r.Height, ndTop = r.Top;
             if (multiSelect)
@@ -529,7 +521,7 @@ namespace RalvoTor
             // Guarantee that fromInx is less than toInx
             int fromInx = from.Index;
             int toInx = to.Index;
-            TreeNodeCollection NBranch = contextBranch(from);
+            TreeNodeCollection branch = contextBranch(from);
 
             if (fromInx > toInx)
             {
@@ -541,7 +533,7 @@ namespace RalvoTor
             mColl.Clear();
             // Add the nodes from firstInx to lastInx to the currently selected nodes
             for (int i = fromInx; i <= toInx; i++)
-                addToColl(NBranch[i]);
+                addToColl(branch[i]);
         }
 
         // Determine if a node is the first root node and the root node is locked
@@ -642,7 +634,7 @@ namespace RalvoTor
         {
             base.OnDragEnter(e);
 
-            if (e.Data.GetDataPresent(typeof(TreeNode).ToString(), true) == true)
+            if (e.Data.GetDataPresent(typeof(TreeNode).ToString(), true))
                 e.Effect = dragEffect;
             else
                 e.Effect = DragDropEffects.None;
@@ -732,7 +724,7 @@ namespace RalvoTor
                 return;
 
             //Check that the node being dragged is expanded or not
-            Boolean exists = draggedNode.IsExpanded;
+            Boolean wasExpanded = draggedNode.IsExpanded;
 
             TreeView tree = draggedNode.TreeView;
             TreeNodeCollection branch = tree.Nodes;
@@ -762,7 +754,7 @@ namespace RalvoTor
             dropping = false;
 
             //Expand node if it was expanded
-            if (exists)
+            if (wasExpanded)
                 draggedNode.Expand();
         }
         #endregion Drag and Drop
@@ -793,27 +785,27 @@ namespace RalvoTor
         private void tmrAutoScoll_Elapsed(Object sender, System.Timers.ElapsedEventArgs e)
         {
             Point pt = this.PointToClient(Control.MousePosition);
-            TreeNode ndover = GetNodeAt(pt);
+            TreeNode nodeOver = GetNodeAt(pt);
 
-            if (ndover == null)
+            if (nodeOver == null)
                 return;
 
             if (pt.Y < 30)
             {
-                if (ndover.PrevVisibleNode != null)
-                    ndover.PrevVisibleNode.EnsureVisible();
+                if (nodeOver.PrevVisibleNode != null)
+                    nodeOver.PrevVisibleNode.EnsureVisible();
                 return;
             }
             else if (pt.Y > this.Size.Height - 30)
-                if (ndover.NextVisibleNode != null)
-                    ndover.NextVisibleNode.EnsureVisible();
+                if (nodeOver.NextVisibleNode != null)
+                    nodeOver.NextVisibleNode.EnsureVisible();
         }
 
         // Start the scroll timer when the point is near the top or bottom edge
         private void AutoScroll(Point pt)
         {
             if (pt.Y < 30 || pt.Y > this.Size.Height - 30)
-                tmrAutoScoll.Start();
+                tmrAutoScroll.Start();
         }
         #endregion Extra key and timer handling
     }
