@@ -63,7 +63,7 @@ Friend Module MyPlugInCode
   'This Function will output G-code for Spiral V face change
   Public Function SpiralV_Face(ByVal sXwid As String, ByVal sYhight As String, ByVal sTdia As String) As String
 
-    Dim DistCounter, TeachCounter, Finished As Single
+    Dim DistCounter, PassCount, Finished As Single
     Dim r, xo, xi, yo, yi As Single
     Dim xLeft, xRight, yTop, yBottom As Single
     DistCounter = 0.0
@@ -86,12 +86,12 @@ Friend Module MyPlugInCode
 
     ' This is the number of passes rounded up, one per half tool diameter. Yhight 10 with Tdia 4
     ' gives 5, and Yhight 11 gives 6.
-    TeachCounter = Int(Yhight / r)
+    PassCount = Int(Yhight / r)
 
-    If (TeachCounter * r) = Yhight Then
-      TeachCounter = TeachCounter
+    If (PassCount * r) = Yhight Then
+      PassCount = PassCount
     Else
-      TeachCounter = TeachCounter + 1
+      PassCount = PassCount + 1
     End If
 
     'Start with cutting channel for the edge
@@ -139,7 +139,7 @@ Friend Module MyPlugInCode
       DistCounter = DistCounter + 2.0
     End If
 
-    While DistCounter <= TeachCounter
+    While DistCounter <= PassCount
       yTop = yTop - r
       xRight = xRight - r
 
@@ -149,7 +149,7 @@ Friend Module MyPlugInCode
       DistCounter = DistCounter + 1.0
 
       ' The finishing move runs one tool diameter past the edge before the retract.
-      If DistCounter = TeachCounter Then
+      If DistCounter = PassCount Then
         Output.Append("X" & Fmt(xi + Tdia) & vbNewLine)
         Output.Append("G0 Z2.0" & vbNewLine)
         Finished = 1
@@ -166,7 +166,7 @@ Friend Module MyPlugInCode
       Output.Append("X" & Fmt(xLeft) & vbNewLine)
       DistCounter = DistCounter + 1.0
 
-      If DistCounter = TeachCounter Then
+      If DistCounter = PassCount Then
         Output.Append("X" & Fmt(xo - Tdia) & vbNewLine)
         Output.Append("G0 Z2.0" & vbNewLine)
         Finished = 1
