@@ -577,14 +577,14 @@ Partial Public Class MG_CodeBar
         tscboCodeTree.EndUpdate()
     End Sub
 
-    Private Function GetDatFileNames(ByRef fo As String, ByVal searchPattern As String) As List(Of String)
+    Private Function GetDatFileNames(ByVal folder As String, ByVal searchPattern As String) As List(Of String)
         Dim f As String
         Dim number As Integer = 0
         Dim fileList() As String
         Dim strDisplayFileName As String
-        fileList = Directory.GetFiles(fo, searchPattern)
+        fileList = Directory.GetFiles(folder, searchPattern)
         number = fileList.Length
-        Dim fl As New List(Of String)
+        Dim names As New List(Of String)
         For i As Integer = 0 To number - 1
             Try
                 f = fileList(i)
@@ -592,12 +592,12 @@ Partial Public Class MG_CodeBar
                 ' Drops the folder and the extension, so "C:\cfg\Mill.xml" becomes "Mill". A name
                 ' that cannot be cut is skipped.
                 strDisplayFileName = strDisplayFileName.Substring(strDisplayFileName.LastIndexOf(DirectorySeparatorChar) + 1)
-                fl.Add(strDisplayFileName)
+                names.Add(strDisplayFileName)
             Catch
                 'ignore
             End Try
         Next i
-        Return fl
+        Return names
     End Function
 
     Public Sub ClearTree()
@@ -847,7 +847,7 @@ Partial Public Class MG_CodeBar
     ''' relative to the text passed in, so parentIndex converts them to absolute offsets. For
     ''' example, a parent match at 100 and a child match at index 5 of its text give a child at 105.
     ''' </summary>
-    Private Sub ProcessCodeTree(ByVal parentIndex As Integer, ByRef gCode As String, ByVal templateNodes As TreeNodeCollection, ByRef ndsContext As TreeNodeCollection)
+    Private Sub ProcessCodeTree(ByVal parentIndex As Integer, ByVal gCode As String, ByVal templateNodes As TreeNodeCollection, ByVal ndsContext As TreeNodeCollection)
 
         Dim s As String = ""
         For Each nd As TreeNode In templateNodes
@@ -902,13 +902,13 @@ Partial Public Class MG_CodeBar
     ''' 40-character single line gives its first 16 characters plus "...". Text of 16 characters or
     ''' fewer comes back unchanged.
     ''' </summary>
-    Private Function CodeFragment(ByRef sText As String) As String
+    Private Function CodeFragment(ByVal sText As String) As String
         Dim i As Integer = sText.IndexOf(vbLf)
-        If i < 16 AndAlso i > 2 Then
+        If i < MaxCodeTreeTextLength AndAlso i > 2 Then
             Return sText.Substring(0, i) & "..."
         End If
-        If sText.Length > 16 Then
-            Return sText.Substring(0, 16) & "..."
+        If sText.Length > MaxCodeTreeTextLength Then
+            Return sText.Substring(0, MaxCodeTreeTextLength) & "..."
         Else
             Return sText
         End If
@@ -941,7 +941,7 @@ Partial Public Class MG_CodeBar
     ''' begins.
     ''' </summary>
     Private Sub tvCodeTree_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvCodeTree.NodeMouseClick
-        Dim selStart As Integer, selEnd As Integer, startPos As Integer, endPos As Integer
+        Dim selStart As Integer, selLength As Integer, startPos As Integer, endPos As Integer
         Try
             If e.Node.Tag IsNot Nothing Then
                 tvCodeTree.Invalidate()
@@ -951,19 +951,19 @@ Partial Public Class MG_CodeBar
                     If endPos > startPos Then
                         selStart = startPos
                         If My.Computer.Keyboard.CtrlKeyDown Then
-                            selEnd = endPos - startPos
+                            selLength = endPos - startPos
                         Else
-                            selEnd = endPos - startPos + Integer.Parse(e.Node.Tag.ToString.Split(","c)(1))
+                            selLength = endPos - startPos + Integer.Parse(e.Node.Tag.ToString.Split(","c)(1))
                         End If
-                        RaiseEvent CodeNodeRangeSelect(e.Node, mLastSelectedCodenode, selStart, selEnd)
+                        RaiseEvent CodeNodeRangeSelect(e.Node, mLastSelectedCodenode, selStart, selLength)
                     Else
                         selStart = endPos
                         If My.Computer.Keyboard.CtrlKeyDown Then
-                            selEnd = startPos - endPos
+                            selLength = startPos - endPos
                         Else
-                            selEnd = startPos - endPos + Integer.Parse(mLastSelectedCodenode.Tag.ToString.Split(","c)(1))
+                            selLength = startPos - endPos + Integer.Parse(mLastSelectedCodenode.Tag.ToString.Split(","c)(1))
                         End If
-                        RaiseEvent CodeNodeRangeSelect(mLastSelectedCodenode, e.Node, selStart, selEnd)
+                        RaiseEvent CodeNodeRangeSelect(mLastSelectedCodenode, e.Node, selStart, selLength)
                     End If
                 Else
                     RaiseEvent CodeNodeClick(e.Node, e.Button, Integer.Parse(e.Node.Tag.ToString.Split(","c)(0)), Integer.Parse(e.Node.Tag.ToString.Split(","c)(1)))
@@ -1032,8 +1032,8 @@ Partial Public Class MG_CodeBar
                 If rtbSnippet.SelectionStart = 0 Then Return
                 If .SelectionFont Is Nothing Then Return
 
-                Dim tstms() As ToolStripItem
-                Dim tsm As ToolStripDropDownItem
+                Dim colorItems() As ToolStripItem
+                Dim colorItem As ToolStripDropDownItem
                 Me.SuspendLayout()
                 tscbSize.BeginUpdate()
                 ' The size is a Single converted to text. 12 gives "12", but 10.5 finds no item,
@@ -1048,11 +1048,11 @@ Partial Public Class MG_CodeBar
                 tscbFont.EndUpdate()
                 ' Only named colours match a menu item name. A colour read from RTF usually has a
                 ' hex Name, so the button stays as it is.
-                tstms = tsbColor.DropDownItems.Find(.SelectionColor.Name, False)
-                If (tstms.Length > 0) Then
-                    tsm = CType(tstms(0), ToolStripDropDownItem)
-                    tsbColor.Image = tsm.Image
-                    tsbColor.Text = tsm.Text
+                colorItems = tsbColor.DropDownItems.Find(.SelectionColor.Name, False)
+                If (colorItems.Length > 0) Then
+                    colorItem = CType(colorItems(0), ToolStripDropDownItem)
+                    tsbColor.Image = colorItem.Image
+                    tsbColor.Text = colorItem.Text
                 End If
             End With
         Catch
@@ -1351,12 +1351,12 @@ Partial Public Class MG_CodeBar
     Public Sub AddFileToHistory(ByVal f As String, ByRef files As Specialized.StringCollection, ByVal max As Integer)
 
         Dim fDate As Date = Date.Now
-        Dim aFSF As String
-        Dim path1 As String = f, Path2 As String
+        Dim stamp As String
+        Dim path1 As String = f, shortPath As String
         Dim aFile() As String
         Dim BolExists As Boolean
 
-        Path2 = LongDirFix(f)
+        shortPath = LongDirFix(f)
 
         BolExists = False
 
@@ -1364,16 +1364,16 @@ Partial Public Class MG_CodeBar
         mHistoryFiles = files
         If mHistoryFiles.Count > max Then mHistoryFiles.RemoveAt(0)
 
-        aFSF = "D|" & Date.Now.Year & "|" & Date.Now.Month & "|" & Date.Now.Day & _
+        stamp = "D|" & Date.Now.Year & "|" & Date.Now.Month & "|" & Date.Now.Day & _
             "|" & Date.Now.Hour & "|" & Date.Now.Minute & "|" & Date.Now.Second
         For i As Integer = 0 To mHistoryFiles.Count - 1
-            aFile = mHistoryFiles(i).Split(CType("=", Char))
+            aFile = mHistoryFiles(i).Split("="c)
             path1 = aFile(1).Trim
             ' Paths are compared case-insensitively. A known file only gets a new timestamp, and
             ' the whole tree is reloaded so it moves to Today.
             If String.Compare(f, path1, True) = 0 Then
                 BolExists = True
-                mHistoryFiles(i) = aFSF & "=" & path1
+                mHistoryFiles(i) = stamp & "=" & path1
                 LoadFileHistory(mHistoryFiles)
                 Exit For
             End If
@@ -1382,9 +1382,9 @@ Partial Public Class MG_CodeBar
         path1 = f
         'Add to file history if it does not exist; size = max
         If BolExists = False Then
-            mHistoryFiles.Add(aFSF & "=" & path1)
+            mHistoryFiles.Add(stamp & "=" & path1)
 
-            Dim tn As New TreeNode(Path2)
+            Dim tn As New TreeNode(shortPath)
             tn.Tag = path1
 
             tn.ToolTipText = fDate.ToString & vbCrLf & path1
@@ -1405,7 +1405,7 @@ Partial Public Class MG_CodeBar
         TabSnippets.Enabled = isenabled
     End Sub
 
-    Private Sub RemoveFromFaorites(ByVal nd As TreeNode)
+    Private Sub RemoveFromFavorites(ByVal nd As TreeNode)
         Try
             mFavoriteFiles.Remove(nd.Tag.ToString)
             nd.Remove()
@@ -1440,7 +1440,7 @@ Partial Public Class MG_CodeBar
     Public Sub LoadFileFavorites(ByRef favorites As Specialized.StringCollection)
         Dim tn As TreeNode
         Dim fDate As DateTime
-        Dim ttString As String, s As String, s2 As String
+        Dim filePath As String, s As String, display As String
 
         Try
             tvHistory.BeginUpdate()
@@ -1449,25 +1449,25 @@ Partial Public Class MG_CodeBar
             tvHistory.Nodes(0).Nodes.Clear()
             If mFavoriteFiles Is Nothing Then Return
             For i As Integer = mFavoriteFiles.Count - 1 To 0 Step -1
-                ttString = favorites.Item(i)
+                filePath = favorites.Item(i)
 
-                If Not System.IO.File.Exists(ttString) Then
+                If Not System.IO.File.Exists(filePath) Then
                     mFavoriteFiles.RemoveAt(i) : Continue For
                 End If
-                fDate = IO.File.GetLastWriteTime(ttString)
-                s2 = GetFileName(ttString)
-                s = LongDirFix(ttString)
+                fDate = IO.File.GetLastWriteTime(filePath)
+                display = GetFileName(filePath)
+                s = LongDirFix(filePath)
                 If My.Settings.ShowNameFirst Then
-                    tn = New TreeNode(s2 & "  -  " & s)
+                    tn = New TreeNode(display & "  -  " & s)
                 Else
                     tn = New TreeNode(s)
                 End If
-                tn.Tag = ttString
-                tn.ToolTipText = fDate & vbCrLf & ttString
+                tn.Tag = filePath
+                tn.ToolTipText = fDate & vbCrLf & filePath
                 tn.ImageKey = "Document"
                 tn.SelectedImageKey = tn.ImageKey
                 tvHistory.Nodes(0).Nodes.Add(tn)
-                If (IO.File.GetAttributes(ttString) And IO.FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
+                If (IO.File.GetAttributes(filePath) And IO.FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                     tn.ForeColor = Drawing.Color.Blue
                 End If
             Next
@@ -1497,7 +1497,7 @@ Partial Public Class MG_CodeBar
                 tvHistory.Nodes(4).Name
                 For j As Integer = 0 To nd.Nodes.Count - 1
                     For i As Integer = 0 To mHistoryFiles.Count - 1
-                        aFile = mHistoryFiles(i).Split(CType("=", Char))
+                        aFile = mHistoryFiles(i).Split("="c)
                         If String.Compare(nd.Nodes(j).Tag.ToString, aFile(1), True) = 0 Then
                             mHistoryFiles.RemoveAt(i)
                             Exit For
@@ -1518,8 +1518,8 @@ Partial Public Class MG_CodeBar
             Dim aFile() As String
             Dim tn As TreeNode
             Dim dLoaded As Date
-            Dim PathFSP As String, s As String
-            Dim aspan As TimeSpan, display As String
+            Dim filePath As String, s As String
+            Dim age As TimeSpan, display As String
             tvHistory.BeginUpdate()
             ' Indexes 1 to 4 follow the order in the designer: Favorites, Today, Yesterday, Week,
             ' Older.
@@ -1530,10 +1530,10 @@ Partial Public Class MG_CodeBar
             mHistoryFiles = files
             If mHistoryFiles Is Nothing Then Return
             For i As Integer = mHistoryFiles.Count - 1 To 0 Step -1
-                aFile = mHistoryFiles.Item(i).Split(CType("=", Char))
+                aFile = mHistoryFiles.Item(i).Split("="c)
                 If aFile(0).StartsWith("D|") Then
-                    Dim s1() As String = aFile(0).Split(CType("|", Char))
-                    dLoaded = New DateTime(Integer.Parse(s1(1)), Integer.Parse(s1(2)), Integer.Parse(s1(3)), Integer.Parse(s1(4)), Integer.Parse(s1(5)), Integer.Parse(s1(6)))
+                    Dim dateParts() As String = aFile(0).Split("|"c)
+                    dLoaded = New DateTime(Integer.Parse(dateParts(1)), Integer.Parse(dateParts(2)), Integer.Parse(dateParts(3)), Integer.Parse(dateParts(4)), Integer.Parse(dateParts(5)), Integer.Parse(dateParts(6)))
                 Else
                     Try
                         ' Entries not in the "D|" format are parsed as dates. If parsing fails,
@@ -1543,30 +1543,30 @@ Partial Public Class MG_CodeBar
                         dLoaded = Date.Now
                     End Try
                 End If
-                PathFSP = aFile(1).Trim
-                If Not File.Exists(PathFSP) Then
+                filePath = aFile(1).Trim
+                If Not File.Exists(filePath) Then
                     mHistoryFiles.RemoveAt(i) : Continue For
                 End If
-                display = GetFileName(PathFSP)
-                s = LongDirFix(PathFSP)
+                display = GetFileName(filePath)
+                s = LongDirFix(filePath)
 
 
                 'Determine when file was opened
-                aspan = (Now.Subtract(dLoaded))
+                age = (Now.Subtract(dLoaded))
                 If My.Settings.ShowNameFirst Then
                     tn = New TreeNode(display & "  -  " & s)
                 Else
                     tn = New TreeNode(s)
                 End If
-                tn.Tag = PathFSP
-                tn.ToolTipText = dLoaded & vbCrLf & PathFSP
+                tn.Tag = filePath
+                tn.ToolTipText = dLoaded & vbCrLf & filePath
                 tn.ImageKey = "Document"
                 tn.SelectedImageKey = tn.ImageKey
-                If (IO.File.GetAttributes(PathFSP) And IO.FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
+                If (IO.File.GetAttributes(filePath) And IO.FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                     tn.ForeColor = Drawing.Color.Blue
                 End If
                 'File Opened Today
-                Select Case aspan.Days
+                Select Case age.Days
                     ' Days counts whole 24-hour periods, not calendar days. A file opened at 23:00
                     ' and viewed at 08:00 is 9 hours old, so it is in Today. Days 2 to 6 go to
                     ' Week.
@@ -1594,18 +1594,18 @@ Partial Public Class MG_CodeBar
     ''' the end. For example, "C:\Programs\Mill\Fixtures\part100.nc" (36 characters) becomes "C:\
     ''' ...\Fixtures\part100.nc". Strings of 20 characters or fewer are returned unchanged.
     ''' </summary>
-    Private Function LongDirFix(ByRef sInComming As String) As String
+    Private Function LongDirFix(ByVal fullPath As String) As String
         Const allowed As Integer = 20
         Dim i As Integer
-        Dim fileLen As Integer = sInComming.Length
+        Dim fileLen As Integer = fullPath.Length
 
-        If fileLen <= allowed Then Return sInComming
+        If fileLen <= allowed Then Return fullPath
         i = fileLen - allowed
         While i >= 1
-            If sInComming.Chars(i) = DirectorySeparatorChar Then Exit While
+            If fullPath.Chars(i) = DirectorySeparatorChar Then Exit While
             i -= 1
         End While
-        LongDirFix = (sInComming.Substring(0, 3) & " ..." & sInComming.Substring(i))
+        LongDirFix = (fullPath.Substring(0, 3) & " ..." & fullPath.Substring(i))
     End Function
 
 
@@ -1643,7 +1643,7 @@ Partial Public Class MG_CodeBar
     End Sub
 
     Private Sub mnuRemoveFromFavorites_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemoveFromFavorites.Click
-        RemoveFromFaorites(tvHistory.SelectedNode)
+        RemoveFromFavorites(tvHistory.SelectedNode)
     End Sub
 
     Private Sub tvHistory_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tvHistory.DoubleClick

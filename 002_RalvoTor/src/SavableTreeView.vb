@@ -65,7 +65,7 @@ Public Class SavableTreeView
     ''' Writes one Node element. All attributes must be written before the recursive child
     ''' calls, since the writer cannot add attributes after child content has begun.
     ''' </summary>
-    Private Sub WriteNode(ByRef nd As TreeNode, ByRef xWriter As System.Xml.XmlWriter)
+    Private Sub WriteNode(ByVal nd As TreeNode, ByVal xWriter As System.Xml.XmlWriter)
 
         Dim childNode As TreeNode
         With xWriter
@@ -152,7 +152,7 @@ Public Class SavableTreeView
     ''' Reads sibling Node elements into nds and returns at the first EndElement, which closes
     ''' the current level. A child level returns to its parent this way.
     ''' </summary>
-    Private Shared Sub AddNodes(ByRef nds As TreeNodeCollection, ByRef xReader As Xml.XmlReader)
+    Private Shared Sub AddNodes(ByVal nds As TreeNodeCollection, ByVal xReader As Xml.XmlReader)
 
         Dim nd As TreeNode 'Child node
         With xReader
@@ -184,7 +184,7 @@ Public Class SavableTreeView
         End With
     End Sub
 
-    Private Shared Sub LoadNodeData(ByRef nd As TreeNode, ByRef xReader As Xml.XmlReader)
+    Private Shared Sub LoadNodeData(ByVal nd As TreeNode, ByVal xReader As Xml.XmlReader)
 
         Dim sImageKey As String
         Dim sSelectedImageKey As String
