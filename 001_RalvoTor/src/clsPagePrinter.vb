@@ -109,21 +109,21 @@ Friend Class clsPagePrinter
         End Set
     End Property
 
-    Public Property HasBoarders() As Boolean
+    Public Property HasBorders() As Boolean
         Get
-            Return mHasBoarders
+            Return mHasBorders
         End Get
         Set(ByVal value As Boolean)
-            mHasBoarders = value
+            mHasBorders = value
         End Set
     End Property
 
-    Public Property Haswatermark() As Boolean
+    Public Property HasWatermark() As Boolean
         Get
-            Return mHaswatermark
+            Return mHasWatermark
         End Get
         Set(ByVal value As Boolean)
-            mHaswatermark = value
+            mHasWatermark = value
         End Set
     End Property
 
@@ -212,8 +212,8 @@ Friend Class clsPagePrinter
 
 #Region " Default Values "
     Private mWatermarkText As String
-    Private mHasBoarders As Boolean
-    Private mHaswatermark As Boolean
+    Private mHasBorders As Boolean
+    Private mHasWatermark As Boolean
     Private mTotalPages As Integer
     Private mHeaderText As String
     Private mFooterText As String
@@ -225,17 +225,18 @@ Friend Class clsPagePrinter
 #Region " Private Methods "
 
     ''' <summary>
-    ''' Height of the tallest word from index st to the end of mPrnWords; 0 when st is past the end.
+    ''' Height of the tallest word from index startIndex to the end of mPrnWords; 0 when startIndex
+    ''' is past the end.
     ''' </summary>
-    Private Function MeasureRemainingWordsHeight(ByVal st As Integer) As Single
-        Dim res As Single
+    Private Function MeasureRemainingWordsHeight(ByVal startIndex As Integer) As Single
+        Dim tallest As Single
 
-        For i As Integer = st To mPrnWords.Count - 1
+        For i As Integer = startIndex To mPrnWords.Count - 1
             Dim pw As PrnWord = mPrnWords(i)
-            res = Math.Max(res, pw.WordSize.Height)
+            tallest = Math.Max(tallest, pw.WordSize.Height)
         Next
 
-        Return res
+        Return tallest
     End Function
 
     ''' <summary>
@@ -329,9 +330,9 @@ Friend Class clsPagePrinter
         'Increase the current column height by the height of the current line
         mCurColumnLinesHeight += ln.LineSize.Height
         'Check if the height we now have is greater than the allowed column height
-        Dim start_new As Boolean = mCurColumnLinesHeight > mColumnRectangle.Height
+        Dim startNewColumn As Boolean = mCurColumnLinesHeight > mColumnRectangle.Height
         'The we go to second column (if print to 2 columns is chosen)
-        If start_new Then
+        If startNewColumn Then
             'We start a whole new column.
             mCurColumnLinesHeight = ln.LineSize.Height
 
@@ -420,28 +421,28 @@ Friend Class clsPagePrinter
     End Sub
 
     Public Sub PrintWatermark(ByVal text As String, ByVal scale As Integer, ByVal angle As Single)
-        Dim secondswap As Matrix = g.Transform
+        Dim transform As Matrix = g.Transform
         ' Scales about the page centre, then rotates about it. With scale 10 and angle -30 the
         ' text is drawn ten times larger and tilted 30 degrees.
         Dim center As New PointF(mPageRectangle.Left + mPageRectangle.Width / 2, mPageRectangle.Top + mPageRectangle.Height / 2)
 
-        secondswap.Translate(center.X, center.Y)
-        secondswap.Scale(scale, scale)
-        secondswap.Translate(-center.X, -center.Y)
-        secondswap.RotateAt(angle, center)
+        transform.Translate(center.X, center.Y)
+        transform.Scale(scale, scale)
+        transform.Translate(-center.X, -center.Y)
+        transform.RotateAt(angle, center)
 
         ' This alignment stays on mLineNumberFormat, so the header, footer and line numbers drawn
         ' later with it are centred vertically too.
         mLineNumberFormat.LineAlignment = StringAlignment.Center
 
-        g.Transform = secondswap
+        g.Transform = transform
 
         g.DrawString(text, mCurFont, Brushes.LightGray, mPageRectangle, mLineNumberFormat)
 
         ' Later drawing on g uses the identity transform, whatever g.Transform held before this
         ' call.
-        secondswap.Reset()
-        g.Transform = secondswap
+        transform.Reset()
+        g.Transform = transform
     End Sub
 
     Public Sub PrintBorders()
@@ -496,11 +497,11 @@ Friend Class clsPagePrinter
             PrintFooter()
         End If
 
-        If Haswatermark Then
+        If HasWatermark Then
             PrintWatermark(WatermarkText, 10, -30)
         End If
 
-        If HasBoarders Then
+        If HasBorders Then
             PrintBorders()
         End If
 
@@ -565,7 +566,7 @@ Friend Class clsPagePrinter
         'Print the line's number
         If mPrintLineNumbers Then
             Dim p As Pen
-            Dim startglyphy As Single
+            Dim arrowY As Single
             mCurPrintBrush.Color = mGutterForeColor
             p = New Pen(mGutterForeColor)
             If ln.LineNumber > 0 Then
@@ -574,11 +575,11 @@ Friend Class clsPagePrinter
                 ' SmoothingMode stays HighQuality on g for all later drawing.
                 g.SmoothingMode = SmoothingMode.HighQuality
 
-                startglyphy = (mGutterRectangle.Top + mGutterRectangle.Bottom) / 2
-                g.DrawLine(p, mGutterRectangle.Right - 4, (startglyphy) - 4, mGutterRectangle.Right - 4, startglyphy)
-                g.DrawLine(p, mGutterRectangle.Right - 4, (startglyphy), mGutterRectangle.Left + 4, startglyphy)
-                g.DrawLine(p, mGutterRectangle.Left + 4, (startglyphy), mGutterRectangle.Left + 8, startglyphy + 3)
-                g.DrawLine(p, mGutterRectangle.Left + 4, (startglyphy), mGutterRectangle.Left + 8, startglyphy - 3)
+                arrowY = (mGutterRectangle.Top + mGutterRectangle.Bottom) / 2
+                g.DrawLine(p, mGutterRectangle.Right - 4, (arrowY) - 4, mGutterRectangle.Right - 4, arrowY)
+                g.DrawLine(p, mGutterRectangle.Right - 4, (arrowY), mGutterRectangle.Left + 4, arrowY)
+                g.DrawLine(p, mGutterRectangle.Left + 4, (arrowY), mGutterRectangle.Left + 8, arrowY + 3)
+                g.DrawLine(p, mGutterRectangle.Left + 4, (arrowY), mGutterRectangle.Left + 8, arrowY - 3)
 
             End If
             p.Dispose()

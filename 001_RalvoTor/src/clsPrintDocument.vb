@@ -55,13 +55,13 @@ Friend Class clsPrintDocument
         Dim firstLine As Integer = mText.Substring(0, SelStart).Count(Function(c) c = ControlChars.Lf) + 1
         Dim printer As New clsPagePrinter(g, margins, gutterFont, If(mForcedFont Is Nothing, colors.GutterForeColor, Color.Black), mLineCount,
                                           firstLine, PrintLineNumbers, Print2Columns, colors.Indent * 10)
-        printer.HasBoarders = DrawBorders
+        printer.HasBorders = DrawBorders
         printer.HeaderText = HeaderText
         ' An unlicensed program prints a header on every page, so its room is kept from the start.
         If LicenseForm.LicenseLevel >= LicenseMgr.eLicenseLevel.eLicExpired AndAlso Not printer.HasHeader Then printer.HasHeader = True
         printer.FooterText = FooterText
         printer.WatermarkText = WatermarkText
-        printer.Haswatermark = WatermarkText.Length > 0
+        printer.HasWatermark = WatermarkText.Length > 0
         Dim lineHasWords As Boolean = False
         For Each run As clsColorScheme.StyledRun In Scheme.GetRuns(mText, SelStart, SelLength, ColorByMode AndAlso mForcedFont Is Nothing)
             If run.Setting Is Nothing Then
