@@ -29,7 +29,7 @@ Friend Class frmShareFiles
     ''' Remote previews are downloaded here, and the whole folder is deleted in FormClosing.
     ''' </summary>
     Private mTempFolder As String = System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Temp, "Discrim\")
-    Private mDownloadDesination As String
+    Private mDownloadDestination As String
     Private mRequestFile As String
     Private mIsPreview As Boolean = True
 
@@ -71,10 +71,10 @@ Friend Class frmShareFiles
     Private Sub PopulateLocalTreeWithSnippets()
         Dim folderName As String
         Dim folderImageIndex As Integer = 0
-        Dim snIpperImageIndex As Integer = 1
+        Dim snippetImageIndex As Integer = 1
         Try
             folderImageIndex = ImageList1.Images.IndexOfKey("Folder")
-            snIpperImageIndex = ImageList1.Images.IndexOfKey("Snippet")
+            snippetImageIndex = ImageList1.Images.IndexOfKey("Snippet")
 
             Dim dirs As ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetDirectories(SnippetsFolder)
             Dim folder As String
@@ -91,10 +91,10 @@ Friend Class frmShareFiles
                     dirNode = New TreeNode(folderName, folderImageIndex, folderImageIndex)
                     .Nodes.Add(dirNode)
 
-                    Dim snipps As ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(folder, FileIO.SearchOption.SearchTopLevelOnly, "*.rtf")
-                    For Each snip In snipps
+                    Dim snippetFiles As ObjectModel.ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(folder, FileIO.SearchOption.SearchTopLevelOnly, "*.rtf")
+                    For Each snip In snippetFiles
                         Dim snipName As String = System.IO.Path.GetFileNameWithoutExtension(snip)
-                        fileNode = New TreeNode(snipName, snIpperImageIndex, snIpperImageIndex)
+                        fileNode = New TreeNode(snipName, snippetImageIndex, snippetImageIndex)
                         dirNode.Nodes.Add(fileNode)
                         fileNode.Tag = snip
                         fileNode.EnsureVisible()
@@ -109,17 +109,17 @@ Friend Class frmShareFiles
             mLog.LogError(ex)
         End Try
     End Sub
-    Private Sub PopulateLocalTreeWithFiles(ByVal fo As String)
+    Private Sub PopulateLocalTreeWithFiles(ByVal folder As String)
         Try
             Dim imageIndex As Integer = ImageList1.Images.IndexOfKey("XMLFile")
-            Dim filess() As String
-            filess = System.IO.Directory.GetFiles(fo, "*.xml")
+            Dim xmlFiles() As String
+            xmlFiles = System.IO.Directory.GetFiles(folder, "*.xml")
             Dim tempNode As TreeNode
             Dim fName As String
             With tvLocal
                 .BeginUpdate()
                 .Nodes.Clear()
-                For Each file As String In filess
+                For Each file As String In xmlFiles
                     fName = System.IO.Path.GetFileNameWithoutExtension(file)
                     tempNode = New TreeNode(fName, imageIndex, imageIndex)
                     tempNode.Tag = file
@@ -168,11 +168,11 @@ Friend Class frmShareFiles
         Dim fName As String = ""
         Dim folderName As String = ""
         Dim folderImageIndex As Integer = 0
-        Dim snIpperImageIndex As Integer = 1
+        Dim snippetImageIndex As Integer = 1
 
         Try
             folderImageIndex = ImageList1.Images.IndexOfKey("Folder")
-            snIpperImageIndex = ImageList1.Images.IndexOfKey("Snippet")
+            snippetImageIndex = ImageList1.Images.IndexOfKey("Snippet")
 
             Dim files() As String
             Dim tNode As TreeNode
@@ -198,9 +198,9 @@ Friend Class frmShareFiles
                             ' Looked up again because Add only ran when the folder was new.
                             dNode = .Nodes.Item(folderName)
                             'add child node
-                            tNode = dNode.Nodes.Add(fName, fName, snIpperImageIndex, snIpperImageIndex)
+                            tNode = dNode.Nodes.Add(fName, fName, snippetImageIndex, snippetImageIndex)
                         Else
-                            tNode = .Nodes.Add(fName, fName, snIpperImageIndex, snIpperImageIndex)
+                            tNode = .Nodes.Add(fName, fName, snippetImageIndex, snippetImageIndex)
                         End If
                         tNode.Tag = file
                         tNode.EnsureVisible()
@@ -338,9 +338,9 @@ Friend Class frmShareFiles
                 mRequestFile = e.Node.Tag.ToString()
                 ' The server-supplied name is resolved inside the temp folder. CombineWithinFolder
                 ' throws if the name would resolve outside it.
-                mDownloadDesination = CombineWithinFolder(mTempFolder, e.Node.Tag.ToString)
-                WriteBytesToFile(mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile), mDownloadDesination)
-                UpdatePreview(mDownloadDesination)
+                mDownloadDestination = CombineWithinFolder(mTempFolder, e.Node.Tag.ToString)
+                WriteBytesToFile(mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile), mDownloadDestination)
+                UpdatePreview(mDownloadDestination)
             End If
         Catch ex As Exception
             mLog.LogError(ex)
@@ -351,7 +351,7 @@ Friend Class frmShareFiles
     End Sub
 
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
-        Dim mByte() As Byte = Nothing
+        Dim fileBytes() As Byte = Nothing
         Try
             Cursor = Cursors.WaitCursor
             Select Case mShareType
@@ -359,9 +359,9 @@ Friend Class frmShareFiles
                     For Each nd As TreeNode In tvRemote.Nodes
                         If nd.Checked Then
                             mRequestFile = nd.Tag.ToString()
-                            mDownloadDesination = CombineWithinFolder(DatPath, mRequestFile)
-                            mByte = mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile)
-                            WriteBytesToFile(mByte, mDownloadDesination)
+                            mDownloadDestination = CombineWithinFolder(DatPath, mRequestFile)
+                            fileBytes = mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile)
+                            WriteBytesToFile(fileBytes, mDownloadDestination)
                         End If
                     Next
                 Case ShareType.Snippets
@@ -369,16 +369,16 @@ Friend Class frmShareFiles
                         For Each subNd As TreeNode In nd.Nodes
                             If subNd.Checked Then
                                 mRequestFile = subNd.Tag.ToString()
-                                mDownloadDesination = CombineWithinFolder(DatPath, mRequestFile)
-                                mByte = mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile)
-                                WriteBytesToFile(mByte, mDownloadDesination)
+                                mDownloadDestination = CombineWithinFolder(DatPath, mRequestFile)
+                                fileBytes = mWebCustStatus.GetLibFile(My.Resources.datGUID, mRequestFile)
+                                WriteBytesToFile(fileBytes, mDownloadDestination)
                             End If
                         Next
                     Next
             End Select
-            ' mByte stays Nothing unless at least one checked item was fetched, so the refresh
+            ' fileBytes stays Nothing unless at least one checked item was fetched, so the refresh
             ' only runs after a download.
-            If mByte IsNot Nothing Then btnRefresh.PerformClick()
+            If fileBytes IsNot Nothing Then btnRefresh.PerformClick()
         Catch ex As Exception
             lblStatus.Text = ex.Message
             mLog.LogError(ex)
@@ -471,8 +471,8 @@ Friend Class frmShareFiles
     ''' FileMode.Create, and a zero-length array leaves an empty file.
     ''' </summary>
     Private Sub WriteBytesToFile(ByVal b() As Byte, ByVal fileName As String)
-        Dim di As String = System.IO.Path.GetDirectoryName(fileName)
-        If Not System.IO.Directory.Exists(di) Then System.IO.Directory.CreateDirectory(di)
+        Dim folder As String = System.IO.Path.GetDirectoryName(fileName)
+        If Not System.IO.Directory.Exists(folder) Then System.IO.Directory.CreateDirectory(folder)
         Using stream As New System.IO.FileStream(fileName, IO.FileMode.Create)
             stream.Write(b, 0, b.Length)
             stream.Close()
