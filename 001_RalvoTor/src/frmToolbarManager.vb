@@ -7,8 +7,8 @@ Friend Class frmToolbarManager
     Private mAlignSetting, mStyle As Short  'class level settings
     Dim mTb As System.Windows.Forms.ToolStrip
     Dim mLog As clsLogger = clsLogger.Instance("")
-    Dim mTIR As Windows.Forms.TextImageRelation = TextImageRelation.ImageBeforeText
-    Dim mTOB As Windows.Forms.ToolStripItemDisplayStyle = ToolStripItemDisplayStyle.Image
+    Dim mTextImageRelation As Windows.Forms.TextImageRelation = TextImageRelation.ImageBeforeText
+    Dim mTextOnButtons As Windows.Forms.ToolStripItemDisplayStyle = ToolStripItemDisplayStyle.Image
 
 	''' <summary>
 	''' Changes are made directly to this strip while the dialog is open.
@@ -36,7 +36,7 @@ Friend Class frmToolbarManager
         Dim tsi As System.Windows.Forms.ToolStripItem
         Select Case ts.Name
             Case frmApp.ToolStripMain.Name
-                My.Settings.Item("ToolStripMainDockAndVisibility") = CStr(ts.Parent.Name & "," & CStr(ts.Visible))
+                My.Settings.Item("ToolStripMainDockAndVisibility") = ts.Parent.Name & "," & CStr(ts.Visible)
                 My.Settings.Item("ToolStripMainLocation") = ts.Location
                 For Each tsi In ts.Items
                     col.Add(tsi.Name & "|" & tsi.Tag.ToString)
@@ -44,7 +44,7 @@ Friend Class frmToolbarManager
                 My.Settings.ToolStripMainButtons = col
 
             Case frmApp.ToolStripUser.Name
-                My.Settings.Item("ToolStripUserDockAndVisibility") = CStr(ts.Parent.Name & "," & CStr(ts.Visible))
+                My.Settings.Item("ToolStripUserDockAndVisibility") = ts.Parent.Name & "," & CStr(ts.Visible)
                 My.Settings.Item("ToolStripUserLocation") = ts.Location
                 For Each tsi In ts.Items
                     col.Add(tsi.Name & "|" & tsi.Tag.ToString)
@@ -54,7 +54,7 @@ Friend Class frmToolbarManager
             ' For this strip only dock and location are kept, so restore leaves tButtons Nothing
             ' and skips the button step.
             Case frmApp.ToolStripQuickFind.Name
-                My.Settings.Item("ToolStripNavDockAndVisibility") = CStr(ts.Parent.Name & "," & CStr(ts.Visible))
+                My.Settings.Item("ToolStripNavDockAndVisibility") = ts.Parent.Name & "," & CStr(ts.Visible)
                 My.Settings.Item("ToolStripNavLocation") = ts.Location
 
         End Select
@@ -118,10 +118,10 @@ Friend Class frmToolbarManager
         End If
         ts.ResumeLayout()
     End Sub
-    Private Shared Sub MoveButtonTo(ByRef tb As System.Windows.Forms.ToolStrip, ByRef sMoveingBtn As String, ByRef position As Integer)
+    Private Shared Sub MoveButtonTo(ByRef tb As System.Windows.Forms.ToolStrip, ByRef buttonName As String, ByRef position As Integer)
         If position < tb.Items.Count Then
             ' Inserting an item the strip already holds moves it rather than adding a second copy.
-            tb.Items.Insert(position, tb.Items.Item(sMoveingBtn))
+            tb.Items.Insert(position, tb.Items.Item(buttonName))
         End If
     End Sub
 #End Region
@@ -198,10 +198,10 @@ Friend Class frmToolbarManager
     Private Sub cboTextImageRelation_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTextImageRelation.SelectedIndexChanged
         Dim tsi As Windows.Forms.ToolStripItem
         ' Combo items must match TextImageRelation member names exactly, or Parse throws.
-        mTIR = CType([Enum].Parse(GetType(Windows.Forms.TextImageRelation), Me.cboTextImageRelation.SelectedItem.ToString), Windows.Forms.TextImageRelation)
+        mTextImageRelation = CType([Enum].Parse(GetType(Windows.Forms.TextImageRelation), Me.cboTextImageRelation.SelectedItem.ToString), Windows.Forms.TextImageRelation)
         mTb.SuspendLayout()
         For Each tsi In mTb.Items
-            tsi.TextImageRelation = mTIR
+            tsi.TextImageRelation = mTextImageRelation
         Next
         mTb.ResumeLayout()
     End Sub
@@ -209,17 +209,17 @@ Friend Class frmToolbarManager
 
         Try
             If chkTextOnButtons.Checked Then
-                mTOB = ToolStripItemDisplayStyle.ImageAndText
+                mTextOnButtons = ToolStripItemDisplayStyle.ImageAndText
             Else
-                mTOB = ToolStripItemDisplayStyle.Image
+                mTextOnButtons = ToolStripItemDisplayStyle.Image
             End If
             Select Case mTb.Name
                 Case frmApp.ToolStripMain.Name
-                    My.Settings.TextImageRelation1 = mTIR
-                    My.Settings.TextOnButtons1 = mTOB
+                    My.Settings.TextImageRelation1 = mTextImageRelation
+                    My.Settings.TextOnButtons1 = mTextOnButtons
                 Case frmApp.ToolStripUser.Name
-                    My.Settings.TextImageRelation2 = mTIR
-                    My.Settings.TextOnButtons2 = mTOB
+                    My.Settings.TextImageRelation2 = mTextImageRelation
+                    My.Settings.TextOnButtons2 = mTextOnButtons
             End Select
         Catch ex As Exception
             mLog.LogError(ex)
@@ -230,19 +230,19 @@ Friend Class frmToolbarManager
             Init()
             Select Case mTb.Name
                 Case frmApp.ToolStripMain.Name
-                    mTIR = My.Settings.TextImageRelation1
-                    mTOB = My.Settings.TextOnButtons1
+                    mTextImageRelation = My.Settings.TextImageRelation1
+                    mTextOnButtons = My.Settings.TextOnButtons1
                 Case frmApp.ToolStripUser.Name
-                    mTIR = My.Settings.TextImageRelation2
-                    mTOB = My.Settings.TextOnButtons2
+                    mTextImageRelation = My.Settings.TextImageRelation2
+                    mTextOnButtons = My.Settings.TextOnButtons2
                 Case Else
                     chkTextOnButtons.Enabled = False
                     cboTextImageRelation.Enabled = False
             End Select
-            cboTextImageRelation.SelectedIndex = cboTextImageRelation.FindString(mTIR.ToString)
+            cboTextImageRelation.SelectedIndex = cboTextImageRelation.FindString(mTextImageRelation.ToString)
             ' Only the checked case needs setting; the event then applies ImageAndText to every
             ' button.
-            If mTOB = ToolStripItemDisplayStyle.ImageAndText Then chkTextOnButtons.Checked = True
+            If mTextOnButtons = ToolStripItemDisplayStyle.ImageAndText Then chkTextOnButtons.Checked = True
         Catch ex As Exception
             mLog.LogError(ex)
         End Try
