@@ -25,7 +25,7 @@ Partial Class frmSearchReplace
     Private mScheme As clsColorScheme
     Private mMatchMode As clsColorScheme.MatchType
     Private Shared mInstance As frmSearchReplace
-    Private Shared SyncLock_LOCK As New Object
+    Private Shared mInstanceLock As New Object
 #End Region
 
 #Region " Constructor "
@@ -46,7 +46,7 @@ Partial Class frmSearchReplace
     ''' new form.
     ''' </summary>
     Public Shared Function Instance() As frmSearchReplace
-        SyncLock SyncLock_LOCK
+        SyncLock mInstanceLock
             If (mInstance Is Nothing) Then
                 mInstance = New frmSearchReplace
             End If

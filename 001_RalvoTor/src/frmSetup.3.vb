@@ -281,20 +281,20 @@ Partial Friend Class frmSetup
                 .BeginUpdate()
                 .Nodes.Clear()
                 Dim nd As TreeNode = .Nodes.Add("Shortcut Keys")
-                Dim curnd As TreeNode = nd
+                Dim parent As TreeNode = nd
                 For Each pair As KeyValuePair(Of String, clsShortcuts.KeyData) In mShortcuts.Shortcuts
                     ' A key is a dotted path. For example, "File.Open" goes under the node keyed
                     ' "File" as leaf "Open". Only leaves are added, so "File" must be an earlier
                     ' entry's full key. A missing parent makes the lookup return Nothing, and the
                     ' catch then abandons the whole tree.
-                    Dim str As String() = pair.Key.Split("."c)
-                    Dim count As Integer = str.Length
-                    curnd = nd
+                    Dim parts As String() = pair.Key.Split("."c)
+                    Dim count As Integer = parts.Length
+                    parent = nd
                     For i As Integer = 0 To count - 2
-                        curnd = curnd.Nodes(str(i))
+                        parent = parent.Nodes(parts(i))
                     Next
-                    Dim t As TreeNode = curnd.Nodes.Add(str(count - 1), pair.Value.Text)
-                    t.Tag = pair.Value
+                    Dim leaf As TreeNode = parent.Nodes.Add(parts(count - 1), pair.Value.Text)
+                    leaf.Tag = pair.Value
                 Next
                 .EndUpdate()
                 nd.Expand()

@@ -216,7 +216,7 @@ Partial Friend Class frmSetup
         Me.tsbSaveSendTo.Enabled = True
     End Sub
 
-    Private Sub ImputTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged, txtExePath.TextChanged, txtParameters.TextChanged
+    Private Sub InputTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged, txtExePath.TextChanged, txtParameters.TextChanged
         Me.tsbNewSendTo.Enabled = (Me.txtTitle.Text.Length > 0 And Me.txtExePath.Text.Length > 0)
     End Sub
 

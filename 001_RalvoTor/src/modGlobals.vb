@@ -89,14 +89,14 @@ Module modGlobals
             DatPath = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData, "Data\")
             LicenseFolderByAccess = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
         End If
-        Dim sa As String() = GetOEM()
+        Dim oemLines As String() = GetOEM()
         ' The OEM lines must come in the order name, URL, email, subject. With fewer than four
         ' lines OEM_Name stays unset and the resource defaults are kept.
-        If sa.Length > 3 Then
-            OEM_Name = sa(0)
-            Support_URL = sa(1)
-            Support_Email = sa(2)
-            Support_EmailSubject = sa(3)
+        If oemLines.Length > 3 Then
+            OEM_Name = oemLines(0)
+            Support_URL = oemLines(1)
+            Support_Email = oemLines(2)
+            Support_EmailSubject = oemLines(3)
         End If
         PlugInsFolder = IO.Path.Combine(AppPath, "PlugIns\")
         MacroBDataFolder = IO.Path.Combine(DatPath, "MacroB\")
@@ -134,19 +134,19 @@ Module modGlobals
 	''' missing resource or a read error yields an empty array.
 	''' </summary>
 	Private Function GetOEM() As String()
-        Dim tmp As String = ""
+        Dim contents As String = ""
 
-        Dim sa As String() = {vbNewLine}
+        Dim lineBreaks As String() = {vbNewLine}
         Try
             With New IO.StreamReader(System.Reflection.Assembly.GetEntryAssembly().GetManifestResourceStream("RalvoTor.OEM.dat"))
                 Using sr As New IO.StreamReader(.BaseStream)
-                    tmp = sr.ReadToEnd
+                    contents = sr.ReadToEnd
                     sr.Close()
                 End Using
             End With
         Catch ex As Exception
         End Try
-        Return tmp.Split(sa, StringSplitOptions.RemoveEmptyEntries)
+        Return contents.Split(lineBreaks, StringSplitOptions.RemoveEmptyEntries)
 	End Function
 
 	''' <summary>
@@ -393,21 +393,21 @@ Module modGlobals
     ''' scan starts at index 20. If the nearest separator is at index 14, the result is 3 + 4 + 46 =
     ''' 53 characters.
     ''' </summary>
-    Public Function LongDirFix(ByRef sInComming As String) As String
+    Public Function LongDirFix(ByVal fullPath As String) As String
 
 		'let's not show long folder paths, drop path in middle
 
 		Dim maxLengthDirs As Integer = My.MySettings.Default.MaxMRUDisplay
-		Dim l As Integer = sInComming.Length
-		If l <= maxLengthDirs Then Return sInComming
-		Dim i As Integer = l - maxLengthDirs
+		Dim length As Integer = fullPath.Length
+		If length <= maxLengthDirs Then Return fullPath
+		Dim i As Integer = length - maxLengthDirs
 		' If there is no separator at index 1 or later, i ends at 0 and the whole path is appended
 		' after the prefix.
 		While i >= 1
-			If sInComming.Chars(i) = IO.Path.DirectorySeparatorChar Then Exit While
+			If fullPath.Chars(i) = IO.Path.DirectorySeparatorChar Then Exit While
 			i -= 1
 		End While
-		Return sInComming.Substring(0, 3) & " ..." & sInComming.Substring(i)
+		Return fullPath.Substring(0, 3) & " ..." & fullPath.Substring(i)
 
 	End Function
 
