@@ -126,9 +126,9 @@ Partial Class frmSearchReplace
 
 #End Region
 
-#Region " btnOptions_Click "
+#Region " lblOptions_Click "
 
-    Private Sub btnOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblOptions.Click
+    Private Sub lblOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblOptions.Click
         Me.SuspendLayout()
         ' Option Compare Text makes this key comparison case-insensitive.
         If lblOptions.ImageKey = "Plus" Then
@@ -199,7 +199,7 @@ Partial Class frmSearchReplace
             clsUtils.GetComboList(cboReplace)
             ' The designer starts the options expanded ("Minus"), so one toggle collapses them.
             ' The sender is unused, so Nothing is accepted.
-            If Not My.MySettings.Default.FindReplaceOptionsVisible Then btnOptions_Click(Nothing, Nothing)
+            If Not My.MySettings.Default.FindReplaceOptionsVisible Then lblOptions_Click(Nothing, Nothing)
             chkExcludeComments.Checked = My.MySettings.Default.FindReplaceExcludeComments
             chkHighlightMatch.Checked = My.MySettings.Default.FindReplaceHighlightMatch
             chkMatchCase.Checked = My.MySettings.Default.FindReplaceMatchCase
