@@ -73,7 +73,7 @@ namespace RalvoTor
             this.tmrExpand.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrExpand_Elapsed);
             this.tmrAutoScroll.AutoReset = false;
             this.tmrAutoScroll.SynchronizingObject = this;
-            this.tmrAutoScroll.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrAutoScoll_Elapsed);
+            this.tmrAutoScroll.Elapsed += new System.Timers.ElapsedEventHandler(this.tmrAutoScroll_Elapsed);
 
             ((System.ComponentModel.ISupportInitialize)(this.tmrExpand)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.tmrAutoScroll)).EndInit();
@@ -782,7 +782,7 @@ namespace RalvoTor
         }
 
         // Handle when to scroll when the placeholder approaches the top or bottom of the visible tree
-        private void tmrAutoScoll_Elapsed(Object sender, System.Timers.ElapsedEventArgs e)
+        private void tmrAutoScroll_Elapsed(Object sender, System.Timers.ElapsedEventArgs e)
         {
             Point pt = this.PointToClient(Control.MousePosition);
             TreeNode nodeOver = GetNodeAt(pt);
