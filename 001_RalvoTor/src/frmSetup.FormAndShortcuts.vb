@@ -281,7 +281,7 @@ Partial Friend Class frmSetup
                 .BeginUpdate()
                 .Nodes.Clear()
                 Dim nd As TreeNode = .Nodes.Add("Shortcut Keys")
-                Dim parent As TreeNode = nd
+                Dim parentNode As TreeNode = nd
                 For Each pair As KeyValuePair(Of String, clsShortcuts.KeyData) In mShortcuts.Shortcuts
                     ' A key is a dotted path. For example, "File.Open" goes under the node keyed
                     ' "File" as leaf "Open". Only leaves are added, so "File" must be an earlier
@@ -289,11 +289,11 @@ Partial Friend Class frmSetup
                     ' catch then abandons the whole tree.
                     Dim parts As String() = pair.Key.Split("."c)
                     Dim count As Integer = parts.Length
-                    parent = nd
+                    parentNode = nd
                     For i As Integer = 0 To count - 2
-                        parent = parent.Nodes(parts(i))
+                        parentNode = parentNode.Nodes(parts(i))
                     Next
-                    Dim leaf As TreeNode = parent.Nodes.Add(parts(count - 1), pair.Value.Text)
+                    Dim leaf As TreeNode = parentNode.Nodes.Add(parts(count - 1), pair.Value.Text)
                     leaf.Tag = pair.Value
                 Next
                 .EndUpdate()
