@@ -365,7 +365,7 @@ Partial Public Class MG_CodeBar
                     End If
                     nd.Remove()
                 Case 1
-                    Dim snippetFile As String = Path.Combine(snippetsRootFolder & nd.Parent.Text, nd.Text & ".rtf")
+                    Dim snippetFile As String = SnippetFileOf(nd)
                     If System.IO.File.Exists(snippetFile) Then
                         System.IO.File.Delete(snippetFile)
                     End If
@@ -433,6 +433,11 @@ Partial Public Class MG_CodeBar
         SetButtonsBasedOnSelection()
     End Sub
 
+    ''' <summary>The .rtf file behind a snippet node: its folder under the root, then its name.</summary>
+    Private Function SnippetFileOf(ByVal nd As TreeNode) As String
+        Return Path.Combine(snippetsRootFolder & nd.Parent.Text, nd.Text & ".rtf")
+    End Function
+
     ''' <summary>
     ''' currentSnippetFile is cleared first, so a folder click leaves no file for SaveCurrentSnippet
     ''' to write to.
@@ -444,7 +449,7 @@ Partial Public Class MG_CodeBar
             currentSnippetFile = ""
             rtbSnippet.Clear()
             If e.Node.ImageIndex = 1 Then
-                currentSnippetFile = Path.Combine(snippetsRootFolder & e.Node.Parent.Text, e.Node.Text & ".rtf")
+                currentSnippetFile = SnippetFileOf(e.Node)
                 rtbSnippet.LoadFile(currentSnippetFile, RichTextBoxStreamType.RichText)
                 ' Clear raises TextChanged, so the dirty flag is reset only after loading. Mono's
                 ' LoadFile raises none, so Insert is enabled here.
